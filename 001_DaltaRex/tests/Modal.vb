@@ -1,0 +1,44 @@
+''' <summary>
+''' Lets a test run code that opens modal windows (dialogs, message boxes) without waiting on a person:
+''' each window that opens while the work runs is handed to the answer, which fills it and clicks a button or closes it.
+''' </summary>
+Public Module Modal
+    Public Sub Answer(work As Action, Optional answer As Action(Of Form) = Nothing)
+        Dim seen As New HashSet(Of Form)
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer() With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.Visible OrElse Not f.Modal OrElse seen.Contains(f) Then Continue For
+                    seen.Add(f)
+                    Try
+                        If answer Is Nothing Then f.Close() Else answer(f)
+                    Catch ex As Exception
+                        failure = ex
+                        f.Close()
+                    End Try
+                Next
+            End Sub
+        timer.Start()
+        Try
+            work()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        If failure IsNot Nothing Then Throw New Exception("A modal window's answer failed", failure)
+    End Sub
+
+    ''' <summary>The texts of every control of a form, for asserting on what a message box says.</summary>
+    Public Function TextOf(f As Form) As String
+        Dim parts As New List(Of String) From {f.Text}
+        Dim stack As New Stack(Of Control)(f.Controls.Cast(Of Control)())
+        While stack.Count > 0
+            Dim c = stack.Pop()
+            parts.Add(c.Text)
+            For Each child As Control In c.Controls : stack.Push(child) : Next
+        End While
+        Return String.Join(" ", parts)
+    End Function
+End Module
