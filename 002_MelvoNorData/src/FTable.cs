@@ -42,11 +42,24 @@ namespace MelvoNor.Data
         /// <summary>
         /// The live half: depth, count, data offset, data length, data capacity.
         /// </summary>
-        ulong[] live;
+        ulong[] live, loaded;
         SortedList<byte[], TRecord> rows;
 
+        /// <summary>
+        /// This instance's own changes since its rows were read (true: deleted), so that a commit
+        /// applies them on top of what another instance of the same table committed meanwhile.
+        /// </summary>
+        SortedList<byte[], KeyValuePair<bool, TRecord>> changes = new SortedList<byte[], KeyValuePair<bool, TRecord>>(ByteArrayComparer.Instance);
+        bool cleared;
+
         public uint Depth { get; set; }
-        public byte ActiveHeader { get; private set; }
+        /// <summary>
+        /// Read from the file each time, as another instance of the same table may have committed.
+        /// </summary>
+        public byte ActiveHeader
+        {
+            get { return (byte)(RawFile.Read(Offset, 1)[0] == 1 ? 1 : 0); }
+        }
         public bool IsModified { get; private set; }
         public uint CacheCapacity { get; set; }
         public uint BlockCapacity { get; set; }
@@ -65,7 +78,6 @@ namespace MelvoNor.Data
 
         void ReadHeader()
         {
-            ActiveHeader = (byte)(RawFile.Read(Offset, 1)[0] == 1 ? 1 : 0);
             live = ReadHalf(ActiveHeader);
         }
 
@@ -116,6 +128,7 @@ namespace MelvoNor.Data
                 if (rows != null)
                     return rows;
                 ReadHeader();
+                loaded = live;
                 var list = new SortedList<byte[], TRecord>(ByteArrayComparer.Instance);
                 if (live[3] != 0)
                 {
@@ -143,6 +156,7 @@ namespace MelvoNor.Data
             set
             {
                 Rows[index] = value;
+                changes[index] = new KeyValuePair<bool, TRecord>(false, value);
                 IsModified = true;
             }
         }
@@ -166,7 +180,10 @@ namespace MelvoNor.Data
         public void Delete(byte[] index)
         {
             if (Rows.Remove(index))
+            {
+                changes[index] = new KeyValuePair<bool, TRecord>(true, default(TRecord));
                 IsModified = true;
+            }
         }
 
         public void Delete(TKey key)
@@ -178,6 +195,7 @@ namespace MelvoNor.Data
         {
             for (int i = Bound(lastIndex, true) - 1, first = Bound(firstIndex, false); i >= first; i--)
             {
+                changes[rows.Keys[i]] = new KeyValuePair<bool, TRecord>(true, default(TRecord));
                 rows.RemoveAt(i);
                 IsModified = true;
             }
@@ -282,12 +300,31 @@ namespace MelvoNor.Data
             if (Count > 0)
                 IsModified = true;
             rows = new SortedList<byte[], TRecord>(ByteArrayComparer.Instance);
+            changes.Clear();
+            cleared = true;
         }
 
         public void Commit()
         {
             if (!IsModified)
                 return;
+
+            // Another instance committed since the rows were read: read them again and apply this
+            // instance's own changes on top.
+            live = ReadHalf(ActiveHeader);
+            if (loaded != null && !live.SequenceEqual(loaded))
+            {
+                rows = null;
+                if (cleared)
+                    Rows.Clear();
+                foreach (var change in changes)
+                {
+                    if (change.Value.Key)
+                        Rows.Remove(change.Key);
+                    else
+                        Rows[change.Key] = change.Value.Value;
+                }
+            }
 
             var stream = new MemoryStream();
             var writer = new BinaryWriter(stream);
@@ -321,8 +358,9 @@ namespace MelvoNor.Data
             RawFile.Write(Offset, new[] { spare }, 0, 1);
             RawFile.Flush();
 
-            ActiveHeader = spare;
-            live = half;
+            live = loaded = half;
+            changes.Clear();
+            cleared = false;
             IsModified = false;
         }
 
@@ -332,6 +370,8 @@ namespace MelvoNor.Data
         public void Close()
         {
             rows = null;
+            changes.Clear();
+            cleared = false;
             IsModified = false;
             ReadHeader();
         }

@@ -191,12 +191,16 @@ namespace MelvoNor.Tests
                 var inner = Entries(engine);
                 Assert.Equal(2UL, inner.Count);
                 inner[3] = NewEntry(3);
+                inner.Delete(1);
                 inner.Commit();
-                outer.Close();
+                // The outer instance read its rows before the inner commit; its own change is
+                // applied on top of that commit, not over it.
+                outer.Delete(2);
+                outer.Commit();
                 return 0;
             });
             var keys = With(engine => Entries(engine).Select(r => r.Key).ToArray());
-            Assert.Equal(new long[] { 1, 2, 3 }, keys);
+            Assert.Equal(new long[] { 3 }, keys);
         }
 
         [Fact]
