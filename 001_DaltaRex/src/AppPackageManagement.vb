@@ -104,7 +104,7 @@ Public Class cLicenseManager
     ''' <summary>
     ''' The public key file is written first. If that fails, no private key file is written.
     ''' </summary>
-    Public Shared Function GenerateKeys(ByVal pubFile As String, ByVal privateFile As Boolean) As Boolean
+    Public Shared Function GenerateKeys(ByVal pubFile As String, ByVal privateFile As String) As Boolean
         Dim crypto As RSA = RSA.Create
         Dim t As Boolean = cCommonFunctions1.CreateNewTextFile(pubFile, crypto.ToXmlString(False))
 
