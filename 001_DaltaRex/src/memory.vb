@@ -26,10 +26,10 @@ Public Class memory
                 calculator.comment.Text = "Value stored in " & c & "."
             Case memory.operation.opadd
                 a = a + calculator.prvAns
-                calculator.comment.Text = "Value added to " & c & "." + Environment.NewLine + "Now," + c + "=" + Convert.ToString(a) + "."
+                calculator.comment.Text = "Value added to " & c & "." + Environment.NewLine + "Now," + c + "=" + a.toString(calculator) + "."
             Case memory.operation.opsub
                 a = a - calculator.prvAns
-                calculator.comment.Text = "Value subtracted from " & c & "." + Environment.NewLine + "Now," + c + "=" + Convert.ToString(a) + "."
+                calculator.comment.Text = "Value subtracted from " & c & "." + Environment.NewLine + "Now," + c + "=" + a.toString(calculator) + "."
         End Select
     End Sub
 

@@ -1,3 +1,6 @@
+' Windows Forms under Mono runs one window system for the process: tests that open windows take turns.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Lets a test run code that opens modal windows (dialogs, message boxes) without waiting on a person:
 ''' each window that opens while the work runs is handed to the answer, which fills it and clicks a button or closes it.
