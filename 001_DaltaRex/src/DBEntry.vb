@@ -120,13 +120,20 @@ Public Class DBEntry
         AllEntries = 12
         Contact = 13
         Password = 14
-
-
+        ' Query-only kinds, never stored: Gather maps them onto the stored kinds above.
+        DocumentFile = 101            'attached files (AttachedFile)
+        Multimedia = 102              'attached media (AttachedMedia)
+        Document = 103                'every kind
+        Attached_document = 104       'attached files (AttachedFile)
+        MediaAudio = 105              'voice recordings (AttachedMedia with MediaType Audio)
     End Enum
     Public Enum EnumMediaType As Long
         Audio = 0
         Video = 1
         File = 2
+        ' Query-only, never stored: no particular media type.
+        Undefined = -1
+        None = Undefined
     End Enum
     Public Enum EnumPriorityType As Long
         NotAssigned = 0

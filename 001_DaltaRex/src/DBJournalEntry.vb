@@ -606,7 +606,7 @@ jumpFinish2:
                False, DBEntry.EnumCollectionType.Notebook, False, True)
 
         ' The protected total includes whatever was passed in from the child levels.
-        inputEntry.setStatusValues(c1, c2, c4, lTotalProtectedEntriesFound + lcountData)
+        inputEntry.setStatusValues(c2, c1, c4, lTotalProtectedEntriesFound + lcountData)
         tmpArray.Add(inputEntry)
         If InsertUpdate(session, tmpArray, False, False, False, Nothing) Then
             ' The upward walk stops at an entry with an empty ParentID or when the parent lookup
