@@ -33,9 +33,11 @@ Public Module Modal
         If failure IsNot Nothing Then Throw New Exception("A modal window's answer failed", failure)
     End Sub
 
-    ''' <summary>The texts of every control of a form, for asserting on what a message box says.</summary>
+    ''' <summary>The texts of every control of a form, for asserting on what a message box says
+    ''' (Mono draws a message box's text itself and keeps it in the field msgbox_text).</summary>
     Public Function TextOf(f As Form) As String
-        Dim parts As New List(Of String) From {f.Text}
+        Dim drawn = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim parts As New List(Of String) From {f.Text, drawn?.GetValue(f)}
         Dim stack As New Stack(Of Control)(f.Controls.Cast(Of Control)())
         While stack.Count > 0
             Dim c = stack.Pop()
