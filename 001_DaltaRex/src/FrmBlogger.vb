@@ -188,6 +188,7 @@ fail:
             myService.Credentials = New Google.GData.Client.GDataCredentials(TxtUserID.Text, TxtPassword.Text)
             Dim post As BloggerEntry = myService.Insert(New Uri(myPostUri.Key), newpost)
             If post.Published.Ticks <> 0 Then
+                boolSuccess = True
                 MessageBox.Show("Post published successfully!", "Done", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 MessageBox.Show("Error occured while trying to publish this post!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -14,7 +14,7 @@ Public Class FrmVoiceRecorder
     Public myMediaID As String = ""
     Public boolMediaReplaced As Boolean = False
     Public boolSuccess As Boolean = False
-    Public strOutputFile As String = cCommonFunctions.GenerateWindowsTempPathFilename(False)
+    Public strOutputFile As String = cCommonFunctions1.GenerateWindowsTempPathFilename(False)
 
     Public Sub New()
         ' This call is required by the designer.
@@ -55,7 +55,7 @@ Public Class FrmVoiceRecorder
         If Not IsNothing(waveIn) Then
             StopRecording()
         End If
-        cCommonFunctions.DeleteFile(strOutputFile)
+        cCommonFunctions1.DeleteFile(strOutputFile)
         ReleaseAllControls()
         Me.Dispose()
     End Sub
@@ -137,9 +137,9 @@ Public Class FrmVoiceRecorder
 
         End Try
 
-        If Not IsNothing(fInput) Then
+        If Not IsNothing(writer) Then
             Try
-                fInput.Close()
+                writer.Close()
                 fInput.Dispose()
             Catch ex As Exception
             End Try
@@ -167,7 +167,7 @@ Public Class FrmVoiceRecorder
                 fInput = New FileStream(strOutputFile, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
                 writer = New WaveFileWriter(fInput, waveIn.WaveFormat)
                 AddHandler waveIn.DataAvailable, New EventHandler(Of WaveInEventArgs)(AddressOf waveIn_DataAvailable)
-                AddHandler waveIn.RecordingStopped, New EventHandler(AddressOf waveIn_RecordingStopped)
+                AddHandler waveIn.RecordingStopped, New EventHandler(Of StoppedEventArgs)(AddressOf waveIn_RecordingStopped)
                 waveIn.StartRecording()
                 CmdRecord.Enabled = False
                 CmdStop.Enabled = True
@@ -240,7 +240,7 @@ Public Class FrmVoiceRecorder
 
     Private Sub CmdSaveAs_Click(sender As System.Object, e As System.EventArgs) Handles CmdSaveAs.Click
         Dim objOpenFileDialog As New SaveFileDialog()
-        objOpenFileDialog.FileName = cCommonFunctions.GenerateNewFilename()
+        objOpenFileDialog.FileName = cCommonFunctions1.GenerateNewFilename()
         objOpenFileDialog.Filter = "wave files *.wav|*.wav"
 
         objOpenFileDialog.Title = "Save sound file as"
@@ -248,7 +248,7 @@ Public Class FrmVoiceRecorder
         ' Show the dialog so the user can select a file.
         If objOpenFileDialog.ShowDialog() = DialogResult.OK Then
 
-            cCommonFunctions.CopyFileToFile(strOutputFile, objOpenFileDialog.FileName)
+            cCommonFunctions1.CopyFileToFile(strOutputFile, objOpenFileDialog.FileName)
 
         End If
     End Sub
