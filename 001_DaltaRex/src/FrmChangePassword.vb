@@ -44,6 +44,8 @@ Public Class FrmChangePassword
                 If Not cMyMELVONOR.InsertUpdateEntriesInDB(Me.session, "DBUsers", arrayTest, Date.MinValue) Then
                     MessageBox.Show("Error:-Failed to update DB!", "DB error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
+                    ' compactDB rebuilds the root user from the session's password.
+                    Me.session.myDB.dbPassword = Me.TxtPass1.Text
                     ' saveInfo reads TxtPass1 and the session, so it must run before CloseForm
                     ' disposes the form.
                     If MessageBox.Show("Successfully changed password! Would you like to store DB A/c Information for this Database, in a Text File?", "Question", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then saveInfo()

@@ -360,6 +360,8 @@ Public Class DialogJobTests
             Dim text = File.ReadAllText(info)
             Assert.Contains("N3wSecret", text)
             Assert.Contains(d.DiaryFile, text)
+            ' Compacting rebuilds the user from the session's password, which must be the new one.
+            Assert.True(cMyMELVONOR.compactDB(d.Session))
             Assert.False(d.SignIn(DialogDiary.Pwd))
             Assert.True(d.SignIn("N3wSecret"))
         End Using
