@@ -47,17 +47,15 @@ Public Class FrmEntryVideos
 
     Public Sub doReindexVideos()
         LVVox.Items.Clear()
-        Dim Entries As ArrayList = Nothing
-        If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", Entries, myEntry.ID, True) Then Exit Sub
-        Dim lCount As Long = 0
+        Dim Entries As LinkedList(Of DBJournalEntry) = Nothing
+        ' The entry's media of type Video, as FrmEntryVox lists its recordings.
+        If Not DBJournalEntry.Gather(session, Entries, False, DBEntry.EnumEntryType.Multimedia, True, Nothing, False, False, False, myEntry.ID, True, DBEntry.EnumMediaType.Video, True, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, DBEntry.EnumCollectionType.Notebook, False, False) Then Exit Sub
         LVVox.BeginUpdate()
         For Each a As DBJournalEntry In Entries
-            If a.EntryType <> DBEntry.EnumEntryType.AttachedMedia OrElse a.MediaType <> DBEntry.EnumMediaType.Video OrElse a.boolInTrash Then Continue For
             AddLVVideoEntry(a)
-            lCount += 1
         Next
         LVVox.EndUpdate()
-        LabelCount.Text = lCount & " videos stored in DB."
+        LabelCount.Text = Entries.LongCount & " videos stored in DB."
     End Sub
 
     Public Sub AddLVVideoEntry(ByRef inputEntry As DBJournalEntry)
