@@ -45,38 +45,38 @@ Public Class EntryDialogTests
 
     <Fact>
     Public Sub EntryPassword_Protects_AndOnlyTheRightPasswordRemovesIt()
-        Dim session As TeldeliaDiarySession = Nothing
-        NewDiary(session)
-        Dim entry = SaveNote(session, "Secret plans")
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim entry = d.SaveNote("Secret plans")
 
-        Assert.True(SetPassword(session, entry.ID, "s3cret pass", "s3cret pass"))
-        Dim stored = Reload(session, entry.ID)
-        Assert.True(stored.boolProtectedEntry)
-        Assert.NotEqual("", stored.ProtectionPassword)
-        Assert.DoesNotContain("s3cret pass", stored.ProtectionPassword)
+            Assert.True(SetPassword(session, entry.ID, "s3cret pass", "s3cret pass"))
+            Dim stored = d.Entry(entry.ID)
+            Assert.True(stored.boolProtectedEntry)
+            Assert.NotEqual("", stored.ProtectionPassword)
+            Assert.DoesNotContain("s3cret pass", stored.ProtectionPassword)
 
-        Dim messages As New List(Of String)
-        Assert.False(SetPassword(session, entry.ID, "wrong pass", messages:=messages))
-        Assert.Contains(messages, Function(m) m.Contains("Password incorrect"))
-        Assert.True(Reload(session, entry.ID).boolProtectedEntry)
+            Dim messages As New List(Of String)
+            Assert.False(SetPassword(session, entry.ID, "wrong pass", messages:=messages))
+            Assert.Contains(messages, Function(m) m.Contains("Password incorrect"))
+            Assert.True(d.Entry(entry.ID).boolProtectedEntry)
 
-        Assert.True(SetPassword(session, entry.ID, "s3cret pass"))
-        stored = Reload(session, entry.ID)
-        Assert.False(stored.boolProtectedEntry)
-        Assert.Equal("", stored.ProtectionPassword)
-        cMyMELVONOR.CloseDB(session)
+            Assert.True(SetPassword(session, entry.ID, "s3cret pass"))
+            stored = d.Entry(entry.ID)
+            Assert.False(stored.boolProtectedEntry)
+            Assert.Equal("", stored.ProtectionPassword)
+        End Using
     End Sub
 
     <Fact>
     Public Sub EntryPassword_UnsavedEntry_IsRefused()
-        Dim session As TeldeliaDiarySession = Nothing
-        NewDiary(session)
-        Dim opened As Boolean = False
-        Dim result As Boolean = True
-        Dim messages = Drive(Sub() result = FrmSetEntryPassword.showForm(session, ""), Sub(f) opened = True)
-        Assert.False(result)
-        Assert.False(opened)
-        Assert.Single(messages)
-        cMyMELVONOR.CloseDB(session)
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim opened As Boolean = False
+            Dim result As Boolean = True
+            Dim messages = Drive(Sub() result = FrmSetEntryPassword.showForm(session, ""), Sub(f) opened = True)
+            Assert.False(result)
+            Assert.False(opened)
+            Assert.Single(messages)
+        End Using
     End Sub
 End Class

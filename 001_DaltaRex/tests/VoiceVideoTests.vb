@@ -1,35 +1,11 @@
 Imports NAudio.Wave
 
 ''' <summary>
-''' Helpers for the dialog tests: a new diary in a temp folder, and driving a modal dialog from
-''' the message loop (on this toolkit an answer that opens another modal window must not run
-''' inside the timer tick that handed it the form).
+''' Helpers for the dialog tests: driving a modal dialog from the message loop (on this toolkit
+''' an answer that opens another modal window must not run inside the timer tick that handed it
+''' the form).
 ''' </summary>
 Friend Module DialogKit
-    Public Function NewDiary(ByRef session As TeldeliaDiarySession) As String
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "dlgtest-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        Dim engine As MelvoNor.Data.StorageEngine = Nothing
-        Assert.True(cMyMELVONOR.OpenOrCreateDB(Path.Combine(folder, "diary.Teldelia"), cMyMELVONOR.GlobalDBRootUserID, "Passw0rd", True, False, False, session, engine, True))
-        Return folder
-    End Function
-
-    Public Function SaveNote(session As TeldeliaDiarySession, title As String) As DBJournalEntry
-        Dim note As New DBJournalEntry
-        note.setCommonTexts(title, "a note")
-        note.setEntryType(DBEntry.EnumEntryType.Note)
-        Dim arr As New ArrayList From {note}
-        Assert.True(DBJournalEntry.InsertUpdate(session, arr, False, False, False, Now))
-        Return note
-    End Function
-
-    Public Function Reload(session As TeldeliaDiarySession, id As String) As DBJournalEntry
-        Dim arr As ArrayList = Nothing
-        Assert.True(cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", arr, id, False))
-        Assert.Equal(1, arr.Count)
-        Return arr(0)
-    End Function
-
     Public Function Ctl(Of T As Control)(f As Form, name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
@@ -104,131 +80,133 @@ Public Class VoiceVideoTests
 
     <Fact>
     Public Sub RecordedVoiceNote_IsListedWithItsLength()
-        Dim session As TeldeliaDiarySession = Nothing
-        NewDiary(session)
-        Dim entry = SaveNote(session, "Monday")
-        Dim seconds = RecordVoiceNote(session, entry)
-        Assert.InRange(seconds, 1L, 3L)
-        Dim rows As New List(Of String())
-        WithVoxList(session, entry,
-            Sub(vox)
-                For Each item As ListViewItem In Ctl(Of ListView)(vox, "LVVox").Items
-                    rows.Add(item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray())
-                Next
-            End Sub)
-        Dim row = Assert.Single(rows)
-        Assert.Equal("Morning thoughts", row(0))
-        Assert.Equal(cCommonFunctions1.CalculateSecondsToTime(seconds), row(2))
-        Assert.Equal(1L, Reload(session, entry.ID).lTotalAttachedMedia)
-        cMyMELVONOR.CloseDB(session)
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim entry = d.SaveNote("Monday")
+            Dim seconds = RecordVoiceNote(session, entry)
+            Assert.InRange(seconds, 1L, 3L)
+            Dim rows As New List(Of String())
+            WithVoxList(session, entry,
+                Sub(vox)
+                    For Each item As ListViewItem In Ctl(Of ListView)(vox, "LVVox").Items
+                        rows.Add(item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray())
+                    Next
+                End Sub)
+            Dim row = Assert.Single(rows)
+            Assert.Equal("Morning thoughts", row(0))
+            Assert.Equal(cCommonFunctions1.CalculateSecondsToTime(seconds), row(2))
+            Assert.Equal(1L, d.Entry(entry.ID).lTotalAttachedMedia)
+        End Using
     End Sub
 
     <Fact>
     Public Sub ExportedVoiceNote_IsAWaveOfTheRecordedLength()
-        Dim session As TeldeliaDiarySession = Nothing
-        Dim folder = NewDiary(session)
-        Dim entry = SaveNote(session, "Tuesday")
-        Dim seconds = RecordVoiceNote(session, entry)
-        Dim target = Path.Combine(folder, "note.wav")
-        Dim exported As Boolean = False
-        WithVoxList(session, entry,
-            Sub(vox)
-                Dim media = vox.getMediaEntry(Ctl(Of ListView)(vox, "LVVox").Items(0).Tag)
-                exported = DBJournalEntry.ExportFile(session, media, target)
-            End Sub)
-        Assert.True(exported)
-        Using reader As New WaveFileReader(target)
-            Assert.Equal(8000, reader.WaveFormat.SampleRate)
-            Assert.True(reader.TotalTime.TotalSeconds > 1, "the wave file holds " & reader.TotalTime.ToString())
-            Assert.Equal(seconds, CLng(Math.Round(reader.TotalTime.TotalSeconds, MidpointRounding.ToEven)))
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim folder = d.Folder
+            Dim entry = d.SaveNote("Tuesday")
+            Dim seconds = RecordVoiceNote(session, entry)
+            Dim target = Path.Combine(folder, "note.wav")
+            Dim exported As Boolean = False
+            WithVoxList(session, entry,
+                Sub(vox)
+                    Dim media = vox.getMediaEntry(Ctl(Of ListView)(vox, "LVVox").Items(0).Tag)
+                    exported = DBJournalEntry.ExportFile(session, media, target)
+                End Sub)
+            Assert.True(exported)
+            Using reader As New WaveFileReader(target)
+                Assert.Equal(8000, reader.WaveFormat.SampleRate)
+                Assert.True(reader.TotalTime.TotalSeconds > 1, "the wave file holds " & reader.TotalTime.ToString())
+                Assert.Equal(seconds, CLng(Math.Round(reader.TotalTime.TotalSeconds, MidpointRounding.ToEven)))
+            End Using
         End Using
-        cMyMELVONOR.CloseDB(session)
     End Sub
 
     <Fact>
     Public Sub VoiceNote_PlaysToItsEnd()
-        Dim session As TeldeliaDiarySession = Nothing
-        NewDiary(session)
-        Dim entry = SaveNote(session, "Wednesday")
-        Dim seconds = RecordVoiceNote(session, entry)
-        Dim status As String = ""
-        Dim elapsed As TimeSpan
-        Drive(Sub() FrmEntryVox.showForm(session, entry),
-            Sub(f)
-                If TypeOf f Is FrmEntryVox Then
-                    Ctl(Of ListView)(f, "LVVox").Items(0).Selected = True
-                    Ctl(Of Button)(f, "CmdPlay").PerformClick()
-                Else
-                    Dim sw = Stopwatch.StartNew()
-                    Pump(10000, Function() Ctl(Of Label)(f, "LabelStatus").Text = "Playback complete.")
-                    elapsed = sw.Elapsed
-                    status = Ctl(Of Label)(f, "LabelStatus").Text
-                End If
-            End Sub)
-        Assert.Equal("Playback complete.", status)
-        Assert.InRange(elapsed.TotalSeconds, seconds - 1.0, seconds + 3.0)
-        cMyMELVONOR.CloseDB(session)
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim entry = d.SaveNote("Wednesday")
+            Dim seconds = RecordVoiceNote(session, entry)
+            Dim status As String = ""
+            Dim elapsed As TimeSpan
+            Drive(Sub() FrmEntryVox.showForm(session, entry),
+                Sub(f)
+                    If TypeOf f Is FrmEntryVox Then
+                        Ctl(Of ListView)(f, "LVVox").Items(0).Selected = True
+                        Ctl(Of Button)(f, "CmdPlay").PerformClick()
+                    Else
+                        Dim sw = Stopwatch.StartNew()
+                        Pump(10000, Function() Ctl(Of Label)(f, "LabelStatus").Text = "Playback complete.")
+                        elapsed = sw.Elapsed
+                        status = Ctl(Of Label)(f, "LabelStatus").Text
+                    End If
+                End Sub)
+            Assert.Equal("Playback complete.", status)
+            Assert.InRange(elapsed.TotalSeconds, seconds - 1.0, seconds + 3.0)
+        End Using
     End Sub
 
     <Fact>
     Public Sub PlayingAnUnsavedRecording_TellsTheUser()
-        Dim session As TeldeliaDiarySession = Nothing
-        NewDiary(session)
-        Dim opened As Boolean = False
-        Dim messages = Drive(Sub() FrmPlaySound.showForm(session, ""), Sub(f) opened = True)
-        Assert.False(opened)
-        Assert.Single(messages)
-        cMyMELVONOR.CloseDB(session)
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim opened As Boolean = False
+            Dim messages = Drive(Sub() FrmPlaySound.showForm(session, ""), Sub(f) opened = True)
+            Assert.False(opened)
+            Assert.Single(messages)
+        End Using
     End Sub
 
     <Fact>
     Public Sub DeletedVoiceNote_LeavesTheListAndTheMediaCount()
-        Dim session As TeldeliaDiarySession = Nothing
-        NewDiary(session)
-        Dim entry = SaveNote(session, "Thursday")
-        RecordVoiceNote(session, entry)
-        Assert.Equal(1L, Reload(session, entry.ID).lTotalAttachedMedia)
-        Dim left As Integer = -1
-        WithVoxList(session, entry,
-            Sub(vox)
-                Ctl(Of ListView)(vox, "LVVox").Items(0).Checked = True
-                Ctl(Of Button)(vox, "CmdDelete").PerformClick()
-                left = Ctl(Of ListView)(vox, "LVVox").Items.Count
-            End Sub)
-        Assert.Equal(0, left)
-        Assert.Equal(0L, Reload(session, entry.ID).lTotalAttachedMedia)
-        cMyMELVONOR.CloseDB(session)
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim entry = d.SaveNote("Thursday")
+            RecordVoiceNote(session, entry)
+            Assert.Equal(1L, d.Entry(entry.ID).lTotalAttachedMedia)
+            Dim left As Integer = -1
+            WithVoxList(session, entry,
+                Sub(vox)
+                    Ctl(Of ListView)(vox, "LVVox").Items(0).Checked = True
+                    Ctl(Of Button)(vox, "CmdDelete").PerformClick()
+                    left = Ctl(Of ListView)(vox, "LVVox").Items.Count
+                End Sub)
+            Assert.Equal(0, left)
+            Assert.Equal(0L, d.Entry(entry.ID).lTotalAttachedMedia)
+        End Using
     End Sub
 
     <Fact>
     Public Sub VideoClip_IsAttachedExportedAndDeleted()
-        Dim session As TeldeliaDiarySession = Nothing
-        Dim folder = NewDiary(session)
-        Dim entry = SaveNote(session, "Holiday")
-        Dim clip = Path.Combine(folder, "beach.mp4")
-        Dim bytes(150000) As Byte
-        Dim rnd As New Random(7)
-        rnd.NextBytes(bytes)
-        File.WriteAllBytes(clip, bytes)
-        Dim copy = Path.Combine(folder, "beach-copy.mp4")
-        Dim listed As New List(Of String)
-        Dim countAfterDelete As Integer = -1
-        Dim changed = False
-        Drive(Sub() changed = FrmEntryVideos.showForm(session, entry),
-            Sub(f)
-                Dim videos = DirectCast(f, FrmEntryVideos)
-                Dim list = Ctl(Of ListView)(f, "LVVox")
-                Assert.True(videos.AttachVideo(clip))
-                listed.AddRange(list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
-                Assert.True(videos.ExportVideo(list.Items(0).Tag, copy))
-                list.Items(0).Checked = True
-                Ctl(Of Button)(f, "CmdDelete").PerformClick()
-                countAfterDelete = list.Items.Count
-            End Sub)
-        Assert.True(changed)
-        Assert.Equal({"beach.mp4"}, listed)
-        Assert.Equal(bytes, File.ReadAllBytes(copy))
-        Assert.Equal(0, countAfterDelete)
-        cMyMELVONOR.CloseDB(session)
+        Using d As New DialogDiary()
+            Dim session = d.Session
+            Dim folder = d.Folder
+            Dim entry = d.SaveNote("Holiday")
+            Dim clip = Path.Combine(folder, "beach.mp4")
+            Dim bytes(150000) As Byte
+            Dim rnd As New Random(7)
+            rnd.NextBytes(bytes)
+            File.WriteAllBytes(clip, bytes)
+            Dim copy = Path.Combine(folder, "beach-copy.mp4")
+            Dim listed As New List(Of String)
+            Dim countAfterDelete As Integer = -1
+            Dim changed = False
+            Drive(Sub() changed = FrmEntryVideos.showForm(session, entry),
+                Sub(f)
+                    Dim videos = DirectCast(f, FrmEntryVideos)
+                    Dim list = Ctl(Of ListView)(f, "LVVox")
+                    Assert.True(videos.AttachVideo(clip))
+                    listed.AddRange(list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                    Assert.True(videos.ExportVideo(list.Items(0).Tag, copy))
+                    list.Items(0).Checked = True
+                    Ctl(Of Button)(f, "CmdDelete").PerformClick()
+                    countAfterDelete = list.Items.Count
+                End Sub)
+            Assert.True(changed)
+            Assert.Equal({"beach.mp4"}, listed)
+            Assert.Equal(bytes, File.ReadAllBytes(copy))
+            Assert.Equal(0, countAfterDelete)
+        End Using
     End Sub
 End Class
