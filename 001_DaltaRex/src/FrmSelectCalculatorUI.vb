@@ -1,8 +1,12 @@
 Public Class FrmSelectCalculatorUI
+    Private choice As Integer
+
     Public Shared Sub showForm()
         Dim newForm As New FrmSelectCalculatorUI
-        ' Blocks until a choice or Cancel closes the dialog.
+        ' Blocks until a choice or Cancel closes the dialog; the chosen calculator opens after it.
         newForm.ShowDialog()
+        If newForm.choice = 1 Then Call calculator.showForm()
+        If newForm.choice = 2 Then Call FormCalculator.showForm()
     End Sub
 
     Public Sub ReleaseAllControls()
@@ -20,10 +24,8 @@ Public Class FrmSelectCalculatorUI
     End Sub
 
     Private Sub CmdSelect1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSelect1.Click
-        ' The dialog is disposed before the chosen calculator opens, so it does not stay behind
-        ' it.
-        Call CloseForm()
-        Call calculator.showForm()
+        choice = 1
+        Me.Close()
     End Sub
 
     Private Sub FrmSelectCalculatorUI_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -35,8 +37,8 @@ Public Class FrmSelectCalculatorUI
     End Sub
 
     Private Sub CmdSelect2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSelect2.Click
-        CloseForm()
-        Call FormCalculator.showForm()
+        choice = 2
+        Me.Close()
     End Sub
 
     Private Sub CmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdCancel.Click

@@ -116,7 +116,7 @@ Public Class Number
         ' Negating turns the angle by half a turn and keeps it in (-π, π]. For example, -π/2
         ' becomes -3π/2, then π/2.
         c.amplitude = c.amplitude - Math.PI
-        If c.amplitude < -Math.PI Then
+        If c.amplitude <= -Math.PI Then
             c.amplitude = c.amplitude + 2 * Math.PI
         End If
         Return c
@@ -158,6 +158,8 @@ Public Class Number
         Return c
     End Operator
     Public Shared Operator ^(ByVal a As Number, ByVal b As Number) As Number
+        ' Log(0) is not defined: a power of zero is 0, and 1 when the exponent is 0 too.
+        If a.modulus = 0 Then Return New Number(If(b.modulus = 0, 1, 0))
         Dim d As New Number
         Dim c, e As realnum
         c = Math.Cos(b.amplitude)

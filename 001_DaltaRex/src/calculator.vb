@@ -27,6 +27,10 @@ Public Class calculator
         mem.Show()
     End Sub
 
+    Private Sub calculator_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not IsNothing(mem) Then mem.Close()
+    End Sub
+
     Private Sub eqls_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eqls.Click
         comment.Text = ""
         Try
@@ -38,6 +42,7 @@ Public Class calculator
             inv = 1
             comment.Text = ex.Message
         End Try
+        expression.Select()
     End Sub
 
     Private Sub L_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles L.Click
@@ -50,7 +55,11 @@ Public Class calculator
             s = 0
             expression.Clear()
         End If
+        ' Getting the focus selects all the text, so the caret and selection are put back first.
+        Dim start As Integer = expression.SelectionStart
+        Dim length As Integer = expression.SelectionLength
         expression.Select()
+        expression.Select(start, length)
         expression.Paste(text)
     End Sub
 

@@ -33,14 +33,20 @@ Public Class CalculatorTests
     End Sub
 
     <Fact>
-    Public Sub ChoosingCalculator1OpensItWithTheMemoryPanelAtItsRightEdge()
-        Modal.Answer(AddressOf FrmSelectCalculatorUI.showForm, Sub(f) Ctl(f, "CmdSelect1").PerformClick())
+    Public Sub ChoosingCalculator1OpensItWithTheMemoryPanelAtItsRightEdge_ClosingItClosesThePanel()
+        Dim main As New FrmMain
+        opened.Add(main)
+        main.Show()
+        Modal.Answer(AddressOf main.MnuCalculator.PerformClick, Sub(f) Ctl(f, "CmdSelect1").PerformClick())
         Application.DoEvents()
+        Assert.True(main.Enabled, "the main window stays disabled after choosing a calculator")
         Dim c As calculator = Application.OpenForms.OfType(Of calculator)().Single()
         opened.Add(c)
         Assert.Same(c, c.mem.calculator)
         Assert.True(c.mem.Visible)
         Assert.Equal(c.Right, c.mem.Left)
+        c.Close()
+        Assert.DoesNotContain(c.mem, Application.OpenForms.Cast(Of Form)())
     End Sub
 
     <Fact>
@@ -49,6 +55,10 @@ Public Class CalculatorTests
         Assert.Equal("2+3i", Eval(c, "2+3*i"))
         Assert.Equal(0, c.inv)
         Assert.Equal("0+2i", Eval(c, "(1+i)*(1+i)"))
+        ' A negated number keeps its angle in (-π, π], so its root is +2i, as for 0-4.
+        Assert.EndsWith("+2i", Eval(c, "sqrt(-4)"))
+        Assert.Equal(Eval(c, "sqrt(0-4)"), Eval(c, "sqrt(-4)"))
+        Assert.Equal("0", Eval(c, "0^2"))
     End Sub
 
     <Fact>
@@ -56,7 +66,16 @@ Public Class CalculatorTests
         Dim c = Calc1()
         Dim sep As String = Ctl(c, "L").Text
         Ctl(c, "Angle").SelectedItem = "degree"
-        Assert.Equal("0+2i", Eval(c, "2" & sep & "90"))
+        ' Typed text stays: the separator goes in at the caret.
+        Dim expression As TextBox = Ctl(c, "expression")
+        expression.Text = "2"
+        expression.SelectionStart = 1
+        Ctl(c, "L").PerformClick()
+        expression.AppendText("90")
+        Ctl(c, "eqls").Select()
+        Ctl(c, "eqls").PerformClick()
+        Assert.Equal("0+2i", Ctl(c, "answer").Text)
+        Assert.True(expression.Focused, "the keyboard does not go back to the expression after =")
         Dim mode As ToolStripMenuItem = c.MainMenuStrip.Items(0)
         mode.DropDownItems("PolarToolStripMenuItem").PerformClick()
         Assert.Equal("2" & sep & "90", Eval(c, "2" & sep & "90"))
