@@ -130,7 +130,7 @@ Public Class cLicenseManager
             Dim Key As RSA = RSA.Create
             Key.FromXmlString(cCommonFunctions1.ReadTextFile(privateFile))
 
-            SignXmlDocument(Key, myDoc)
+            If Not SignXmlDocument(Key, myDoc) Then Return False
 
             If Not cCommonFunctions1.CreateNewTextFile(xmlFile, myDoc.OuterXml) Then
                 Return False

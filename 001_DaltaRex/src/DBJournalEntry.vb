@@ -464,10 +464,9 @@ jumpFinish2:
             ' The blob reads through this table's raw file, which is closed below.
             inputEntry.DocumentBlob.File = file
 
-            CopyStreamToFile(inputEntry.DocumentBlob, targetPathFile)
+            bool_returnValue = CopyStreamToFile(inputEntry.DocumentBlob, targetPathFile)
 
 
-            bool_returnValue = True
         Catch ex As Exception
             bool_returnValue = False
         End Try

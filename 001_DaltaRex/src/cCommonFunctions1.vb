@@ -265,10 +265,14 @@ Public Module cCommonFunctions1
         End Using
     End Function
 
-    ''' <summary>Opens a URL or a document with the desktop's default program; errors are ignored.</summary>
+    ''' <summary>Opens a URL or a document with the desktop's default program (xdg-open on Unix); errors are ignored.</summary>
     Public Function OpenInternetUrlOrFile(ByVal strTarget As String) As Boolean
         Try
-            Process.Start(strTarget)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & strTarget & """")
+            Else
+                Process.Start(strTarget)
+            End If
             Return True
         Catch ex As Exception
             Return False

@@ -246,7 +246,7 @@ Public Class cMyMELVONOR
         Dim flag As Boolean = False
 
         Dim newSession As TeldeliaDiarySession = Nothing
-        If Not cMyMELVONOR.OpenOrCreateDB(path, GlobalDBRootUserID, GlobalDBPasswd, True, False, False, newSession, Nothing, True) Then Return False
+        If Not cMyMELVONOR.OpenOrCreateDB(path, GlobalDBRootUserID, session.myDB.dbPassword, True, False, False, newSession, Nothing, False) Then Return False
 
         Dim propertiesEntry As New DBProperties
         propertiesEntry.setValues("", dbType)

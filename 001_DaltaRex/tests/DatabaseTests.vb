@@ -264,8 +264,10 @@ Public Class DatabaseTests
         Dim note = Save(session, NewEntry(DBEntry.EnumEntryType.Note, "Day 1", Named(session, "personal", DBEntry.EnumEntryType.Collection).ID), "copied text")
 
         Assert.True(cMyMELVONOR.CopyXTableToNewDB(session, PathOf("copy"), "DBJournalEntry"))
-        Dim copy = OpenDiary("copy", cMyMELVONOR.GlobalDBPasswd)
-        Assert.True(cMyMELVONOR.AuthenticateUser(copy.myDB.dbObject, cMyMELVONOR.GlobalDBRootUserID, cMyMELVONOR.GlobalDBPasswd))
+        Dim copy = OpenDiary("copy", Password)
+        Assert.True(cMyMELVONOR.AuthenticateUser(copy.myDB.dbObject, cMyMELVONOR.GlobalDBRootUserID, Password))
+        Dim kinds = Function(db As TeldeliaDiarySession) AllEntries(db).Cast(Of DBJournalEntry).Select(Function(e) e.EntryType & " " & e.NameTitle & " " & e.ParentID).OrderBy(Function(x) x).ToList()
+        Assert.Equal(kinds(session), kinds(copy))
         Assert.Equal("copied text", ReadText(copy, ByID(copy, note.ID)))
 
         Dim picked As New ArrayList From {ByID(session, note.ID)}

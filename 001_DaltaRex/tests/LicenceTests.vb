@@ -32,6 +32,8 @@ Public Class LicenceTests
         Dim doc As String = cProductLicense.CreateNewXmlDocumentString()
         Assert.True(cProductLicense.AddXmlNode(doc, cProductLicense.ClientNameNodeName, "abc", doc))
         File.WriteAllText(lic, doc)
+        Assert.False(cLicenseManager.SignLicenseXml(pubFile, lic))
+        Assert.Equal(doc, File.ReadAllText(lic))
         Assert.True(cLicenseManager.SignLicenseXml(privFile, lic))
         Assert.True(cLicenseManager.VerifyXml(pubFile, lic))
 
