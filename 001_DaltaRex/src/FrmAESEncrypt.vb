@@ -89,7 +89,7 @@ Public Class FrmAESEncrypt
     End Sub
 
     ''' <summary>
-    ''' Runs once the form is visible, so a failed lookup below disposes an already shown dialog.
+    ''' Runs once the form is visible, so a failed lookup below closes an already shown dialog.
     ''' </summary>
     Private Sub FrmAESEncrypt_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         configure()
@@ -107,15 +107,15 @@ Public Class FrmAESEncrypt
     Public Sub configure()
         If (myEntryID.Length > 0) Then
             Dim entries2Modify As ArrayList = Nothing
-            ' When the lookup fails or returns no rows, the form is disposed and nothing else is
+            ' When the lookup fails or returns no rows, the form is closed and nothing else is
             ' loaded.
             If (cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", entries2Modify, myEntryID, False) = False) Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                CloseForm()
+                Me.Close()
                 Return
             End If
             If (entries2Modify.Count <= 0) Then
-                CloseForm()
+                Me.Close()
                 Return
             End If
             myEntry = entries2Modify.Item(0)
@@ -243,9 +243,9 @@ Public Class FrmAESEncrypt
             MessageBox.Show(My.Resources.STR_ENTRYSAVESUCCESS, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.boolSuccess = True
             ' Child entry status is updated only after a successful save, before the form is
-            ' disposed.
+            ' closed.
             DBJournalEntry.UpdateChildEntriesStatus(session, myEntry, 0)
-            CloseForm()
+            Me.Close()
         Else
             MessageBox.Show(My.Resources.STR_ENTRYSAVEFAILURE, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

@@ -68,11 +68,11 @@ Public Class FrmBlogger
             Dim blist As ArrayList = Nothing
             If cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", blist, myEntryID, False) = False Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             If blist.Count <= 0 Then
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             myEntry = CType(blist(0), DBJournalEntry)

@@ -46,10 +46,9 @@ Public Class FrmChangePassword
                 Else
                     ' compactDB rebuilds the root user from the session's password.
                     Me.session.myDB.dbPassword = Me.TxtPass1.Text
-                    ' saveInfo reads TxtPass1 and the session, so it must run before CloseForm
-                    ' disposes the form.
+                    ' saveInfo reads TxtPass1 and the session, so it must run before the form closes.
                     If MessageBox.Show("Successfully changed password! Would you like to store DB A/c Information for this Database, in a Text File?", "Question", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then saveInfo()
-                    CloseForm()
+                    Me.Close()
                 End If
             End If
         End If
@@ -89,10 +88,10 @@ Public Class FrmChangePassword
         SaveFileDialog1.OverwritePrompt = True
         If (SaveFileDialog1.ShowDialog() = DialogResult.OK) Then
             If CMyDB.StoreDBAccountInformationToTextFile(SaveFileDialog1.FileName, New System.IO.FileInfo(Me.session.myDB.strDBPathFile).Name, cMyMELVONOR.GlobalDBRootUserID, Me.TxtPass1.Text, Me.session.myDB.strDBPathFile) Then
-                MessageBox.Show(My.Resources.STR_FILESAVED, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 cCommonFunctions1.OpenInternetUrlOrFile(SaveFileDialog1.FileName)
             Else
-                MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
     End Sub

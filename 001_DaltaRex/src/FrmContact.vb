@@ -90,8 +90,6 @@ Public Class FrmContact
     End Sub
 
     Private Sub FrmContact_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' CloseForm is also reached from save and from configure, so it can run more than once for
-        ' one form.
         Call CloseForm()
     End Sub
 
@@ -150,11 +148,11 @@ Public Class FrmContact
             ' without a message.
             If (cMyMELVONOR.GatherEntriesFromDBExt(session, GetType(DBJournalEntry).Name, entryList, myEntryID, False) = False) Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             If (entryList.Count <= 0) Then
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             ' Only the first returned entry is used.
@@ -304,7 +302,7 @@ Public Class FrmContact
             Me.boolSuccess = True
             'Attach entry to its parent, if exists
             Call DBJournalEntry.UpdateChildEntriesStatus(session, myEntry, 0)
-            Call CloseForm()
+            Me.Close()
         Else
             MessageBox.Show(My.Resources.STR_ENTRYSAVEFAILURE, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

@@ -43,6 +43,6 @@ Public Class FrmDateTimeSelect
     Private Sub CmdOK_Click(sender As Object, e As EventArgs) Handles CmdOK.Click
         selectedDateTime = DTPDateTime.Value
         boolSuccess = True
-        CloseForm()
+        Me.Close()
     End Sub
 End Class

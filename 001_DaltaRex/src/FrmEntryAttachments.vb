@@ -119,7 +119,7 @@ Public Class FrmEntryAttachments
         Dim myEntries As LinkedList(Of DBJournalEntry) = Nothing
         If DBJournalEntry.Gather(session, myEntries, False, DBEntry.EnumEntryType.Attached_document, True, DateTime.MinValue, False, False, False, LVFiles.SelectedItems(0).Tag, False, Nothing, False, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, DBEntry.EnumCollectionType.Notebook, False, False) = False Then
             MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            CloseForm()
+            Me.Close()
         End If
         ' An empty result means no stored record matched the selected ID.
         If myEntries.Count <= 0 Then Exit Sub
@@ -132,9 +132,9 @@ Public Class FrmEntryAttachments
         dlgSaveFile.Title = "Save media/attachment as"
         If dlgSaveFile.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
         If DBJournalEntry.ExportFile(session, myEntry, dlgSaveFile.FileName) = True Then
-            MessageBox.Show(My.Resources.STR_FILESAVED, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, dlgSaveFile.FileName), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, dlgSaveFile.FileName), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

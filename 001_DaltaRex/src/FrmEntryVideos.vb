@@ -103,7 +103,7 @@ Public Class FrmEntryVideos
         Dim arrNewRecords As New ArrayList
         arrNewRecords.Add(myVideo)
         If Not DBJournalEntry.InsertUpdate(session, arrNewRecords, True, False, False, Now) Then
-            MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, path), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End If
         boolSuccess = True
@@ -196,10 +196,10 @@ Public Class FrmEntryVideos
     Public Function ExportVideo(id As String, path As String) As Boolean
         Dim videoEntry As DBJournalEntry = getMediaEntry(id)
         If Not IsNothing(videoEntry) AndAlso DBJournalEntry.ExportFile(session, videoEntry, path) Then
-            MessageBox.Show(My.Resources.STR_FILESAVED, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, path), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return True
         End If
-        MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, path), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Return False
     End Function
 

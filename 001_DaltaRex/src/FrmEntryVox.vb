@@ -194,9 +194,9 @@ Public Class FrmEntryVox
         End If
 
         If DBJournalEntry.ExportFile(session, dbEntry, SaveFileDialog1.FileName) Then
-            MessageBox.Show(My.Resources.STR_FILESAVED, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

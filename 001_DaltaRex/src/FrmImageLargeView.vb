@@ -32,7 +32,6 @@ Public Class FrmImageLargeView
         Trace.WriteLine("CloseForm()")
 #End If
 
-        ' CloseForm can be reached more than once, from a click and from FormClosing.
         If Me.IsDisposed Then Return
 
         Me.ReleaseAllControls()
@@ -114,7 +113,7 @@ Public Class FrmImageLargeView
 
     Private Sub PictureBox1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick
         If e.Button = Windows.Forms.MouseButtons.Middle Then Return
-        Me.CloseForm()
+        Me.Close()
     End Sub
 
 End Class

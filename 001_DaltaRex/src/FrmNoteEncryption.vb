@@ -63,11 +63,11 @@ Public Class FrmNoteEncryption
             Dim arrEntries As ArrayList = Nothing
             If Not cMyMELVONOR.GatherEntriesFromDBExt(Me.session, "DBJournalEntry", arrEntries, myEntryID, False) Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Me.CloseForm()
+                Me.Close()
                 Return
             End If
             If arrEntries.Count <= 0 Then
-                Me.CloseForm()
+                Me.Close()
                 Return
             End If
             ' Only the first matching entry is used.

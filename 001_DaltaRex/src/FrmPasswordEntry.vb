@@ -76,12 +76,12 @@ Public Class FrmPasswordEntry
             Dim resultList As ArrayList = Nothing
             If cMyMELVONOR.GatherEntriesFromDBExt(Me.session, GetType(DBJournalEntry).Name, resultList, Me.myEntryID, False) = False Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             ' An empty result closes the dialog without a message.
             If resultList.Count <= 0 Then
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             Me.myEntry = resultList.Item(0)
@@ -163,7 +163,7 @@ Public Class FrmPasswordEntry
                 Me.boolSuccess = True
                 ' Child entries are updated only after the entry itself saved.
                 DBJournalEntry.UpdateChildEntriesStatus(Me.session, Me.myEntry, 0L)
-                CloseForm()
+                Me.Close()
             Else
                 MessageBox.Show(My.Resources.STR_ENTRYSAVEFAILURE, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If

@@ -62,7 +62,7 @@ Public Class FrmPlaySound
         Dim arrMediaRecords As ArrayList = Nothing
         If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", arrMediaRecords, myMediaID, False) OrElse arrMediaRecords.Count <= 0 Then
             MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            CloseForm()
+            Me.Close()
             Exit Sub
         End If
         Dim myMedia As DBJournalEntry = arrMediaRecords.Item(0)

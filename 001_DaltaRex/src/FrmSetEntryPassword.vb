@@ -50,7 +50,7 @@ Public Class FrmSetEntryPassword
         Dim arrEntries As ArrayList = Nothing
         If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", arrEntries, myEntryID, False) OrElse arrEntries.Count <= 0 Then
             MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            CloseForm()
+            Me.Close()
             Exit Sub
         End If
         myEntry = arrEntries.Item(0)
@@ -103,7 +103,7 @@ Public Class FrmSetEntryPassword
             ' Updates the protected counts of the entry's parents.
             DBJournalEntry.UpdateChildEntriesStatus(session, myEntry, 0)
             MessageBox.Show(My.Resources.STR_ENTRYSAVESUCCESS, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            CloseForm()
+            Me.Close()
         Else
             MessageBox.Show(My.Resources.STR_ENTRYSAVEFAILURE, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

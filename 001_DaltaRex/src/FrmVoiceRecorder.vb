@@ -89,12 +89,12 @@ Public Class FrmVoiceRecorder
             Dim arrMediaRecords As ArrayList = Nothing
             If cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", arrMediaRecords, myMediaID, False) = False Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             ' No matching record closes the dialog.
             If arrMediaRecords.Count <= 0 Then
-                CloseForm()
+                Me.Close()
             Else
                 myMedia = arrMediaRecords.Item(0)
                 TxtTitle.Text = myMedia.NameTitle
@@ -253,7 +253,7 @@ Public Class FrmVoiceRecorder
         End If
     End Sub
     Private Sub CmdOK_Click(sender As System.Object, e As System.EventArgs) Handles CmdOK.Click
-        CloseForm()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -296,12 +296,12 @@ Public Class FrmVoiceRecorder
             dtmOldCreationDateTime = myMedia.CreationDateTime
         End If
         If DBJournalEntry.InsertUpdate(session, arrNewRecords, boolMediaReplaced, False, False, dtmOldCreationDateTime) Then
-            MessageBox.Show(My.Resources.STR_FILESAVED, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, TxtTitle.Text), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
             boolSuccess = True
             DBJournalEntry.UpdateChildEntriesStatus(session, myEntry, 0)
-            CloseForm()
+            Me.Close()
         Else
-            MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, TxtTitle.Text), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
     End Sub

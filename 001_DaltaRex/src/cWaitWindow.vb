@@ -73,8 +73,9 @@ Public Class cWaitWindow
         If IsNothing(myWaitWindowCookie) Then Exit Sub
         If IsNothing(myWaitWindowCookie.myWaitWindow) Then Exit Sub
         Try
-            ' ShowDialog runs a message loop on this thread and returns only when the form closes.
-            myWaitWindowCookie.myWaitWindow.ShowDialog()
+            ' Application.Run runs a message loop on this thread and returns only when the form
+            ' closes; unlike ShowDialog it leaves the main window enabled afterwards.
+            Application.Run(myWaitWindowCookie.myWaitWindow)
             myWaitWindowCookie.myWaitWindow.Activate()
             myWaitWindowCookie.myWaitWindow.Focus()
             myWaitWindowCookie.myWaitWindow.BringToFront()

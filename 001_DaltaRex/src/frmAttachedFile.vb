@@ -61,11 +61,11 @@ Public Class FrmAttachedFile
             Dim allEntriesList As ArrayList = Nothing
             If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", allEntriesList, myFileID, False) Then
                 MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             If allEntriesList.Count <= 0 Then
-                CloseForm()
+                Me.Close()
                 Exit Sub
             End If
             ' Only the first record returned is used.
@@ -138,14 +138,14 @@ Public Class FrmAttachedFile
             End If
             ' Now is passed in as the save time.
             If DBJournalEntry.InsertUpdate(session, tmpList, boolMediaReplaced, False, False, Now) Then
-                MessageBox.Show(My.Resources.STR_FILESAVED, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, myFile.StoredFilename), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 boolSuccess = True
 
                 'updates the children activity status to mark as discarded if update is successful.
                 DBJournalEntry.UpdateChildEntriesStatus(session, myEntry, 0)
-                CloseForm()
+                Me.Close()
             Else
-                MessageBox.Show(My.Resources.STR_FILENOTSAVED, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, myFile.StoredFilename), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
     End Sub

@@ -12,6 +12,8 @@ Public Class DialogDiary
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "diary-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly DiaryFile As String = Path.Combine(Folder, "diary.Teldelia")
     Public Session As TeldeliaDiarySession
+    Private mainWindow As FrmMain
+    Private oldPath As String = Nothing
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
@@ -63,6 +65,27 @@ Public Class DialogDiary
         Return note
     End Function
 
+    ''' <summary>The main window on this diary, as behind the start's licence check, with the entry selected in its tree.</summary>
+    Public Function Main(selectID As String) As FrmMain
+        mainWindow = New FrmMain With {.session = Session}
+        mainWindow.Show()
+        mainWindow.LoadTree(selectID)
+        Return mainWindow
+    End Function
+
+    ''' <summary>
+    ''' Puts a stand-in for the desktop's opener (xdg-open) first on PATH; it writes each target it
+    ''' is given as a line of the file whose path is returned.
+    ''' </summary>
+    Public Function StandInOpener() As String
+        Dim opened = Path.Combine(Folder, "opened.txt"), script = Path.Combine(Folder, "xdg-open")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf '%s\n' ""$1"" >> '" & opened & "'" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & script).WaitForExit()
+        oldPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Folder & Path.PathSeparator & oldPath)
+        Return opened
+    End Function
+
     ''' <summary>Shows a dialog modeless, so the test can set its fields and click its buttons.</summary>
     Public Shared Function Open(Of T As Form)(f As T) As T
         f.Show()
@@ -70,15 +93,9 @@ Public Class DialogDiary
         Return f
     End Function
 
-    ''' <summary>
-    ''' Clicks a button, answering the modal windows it opens (closed when no answer is given).
-    ''' The dialogs are shown modeless here, and Mono leaves a modeless window disabled when a
-    ''' modal dialog it opened disposes itself (as these do in CloseForm), so it is enabled again.
-    ''' </summary>
+    ''' <summary>Clicks a button, answering the modal windows it opens (closed when no answer is given).</summary>
     Public Shared Sub Press(button As Button, Optional answer As Action(Of Form) = Nothing)
-        Dim owner = button.FindForm()
         Modal.Answer(Sub() button.PerformClick(), answer)
-        If Not owner.IsDisposed Then owner.Enabled = True
     End Sub
 
     Public Shared Function AllControls(c As Control) As List(Of Control)
@@ -116,6 +133,8 @@ Public Class DialogDiary
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If mainWindow IsNot Nothing Then mainWindow.Close()
+        If oldPath IsNot Nothing Then Environment.SetEnvironmentVariable("PATH", oldPath)
         Session.CloseSession()
         Try
             Directory.Delete(Folder, True)
@@ -171,21 +190,29 @@ Public Class DialogJobTests
                 bmp.Save(photo, Imaging.ImageFormat.Png)
             End Using
             Dim birthday As New Date(1815, 12, 10)
-            Dim f = DialogDiary.Open(New FrmContact With {.session = d.Session, .myParentID = d.Collection(DBEntry.EnumCollectionType.Contact, "A").ID})
-            f.TxtFN.Text = "Ada" : f.TxtLN.Text = "Lovelace" : f.TxtMobile.Text = "0711" : f.TxtHomeEmail.Text = "ada@example.org"
-            f.TxtPhoneNo.Text = "111" : f.doNewPhoneNo()
-            f.TxtPhoneNo.Text = "222" : f.doNewPhoneNo()
-            f.TxtWebsite.Text = "https://ada.example" : f.doNewWebsite()
-            DialogDiary.Press(f.CmdDOB,
-                         Sub(w)
-                             Dim picker = DirectCast(w, FrmDateTimeSelect)
-                             picker.DTPDateTime.Value = birthday
-                             picker.CmdOK.PerformClick()
-                         End Sub)
-            Modal.Answer(AddressOf f.changePhoto, DialogDiary.Reply(openPath:=photo))
-            DialogDiary.Press(f.CmdSave)
-            Assert.True(f.boolSuccess)
-            Dim id = f.myEntry.ID
+            Dim main = d.Main(d.Collection(DBEntry.EnumCollectionType.Contact, "A").ID)
+            Dim id As String = Nothing
+            Dim saved As Boolean = False
+            Drive(Sub() saved = main.NewContact(),
+                  Sub(w)
+                      If TypeOf w Is FrmDateTimeSelect Then
+                          DirectCast(w, FrmDateTimeSelect).DTPDateTime.Value = birthday
+                          DirectCast(w, FrmDateTimeSelect).CmdOK.PerformClick()
+                          Return
+                      End If
+                      Dim f = DirectCast(w, FrmContact)
+                      f.TxtFN.Text = "Ada" : f.TxtLN.Text = "Lovelace" : f.TxtMobile.Text = "0711" : f.TxtHomeEmail.Text = "ada@example.org"
+                      f.TxtPhoneNo.Text = "111" : f.doNewPhoneNo()
+                      f.TxtPhoneNo.Text = "222" : f.doNewPhoneNo()
+                      f.TxtWebsite.Text = "https://ada.example" : f.doNewWebsite()
+                      f.CmdDOB.PerformClick()
+                      Assert.True(f.Enabled, "the contact stays disabled after the date picker")
+                      f.changePhoto()
+                      f.CmdSave.PerformClick()
+                      id = f.myEntry.ID
+                  End Sub, DialogDiary.Reply(openPath:=photo))
+            Assert.True(saved)
+            Assert.True(main.Enabled, "the main window stays disabled after the contact's Save")
 
             Dim g = DialogDiary.Open(New FrmContact With {.session = d.Session, .myEntryID = id})
             Assert.Equal({"Ada", "Lovelace", "0711", "ada@example.org"}, {g.TxtFN.Text, g.TxtLN.Text, g.TxtMobile.Text, g.TxtHomeEmail.Text})
@@ -198,13 +225,16 @@ Public Class DialogJobTests
             Dim large As Image = Nothing
             Modal.Answer(Sub() g.TSBPreviewPhoto.PerformClick(),
                          Sub(w)
-                             large = DirectCast(w, FrmImageLargeView).PictureBox1.Image
-                             w.Close()
+                             Dim picture = DirectCast(w, FrmImageLargeView).PictureBox1
+                             large = picture.Image
+                             ' A click on the picture closes the view.
+                             GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(picture, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
                          End Sub)
             Assert.Same(g.PicBoxPhotograph.Image, large)
-            g.Enabled = True
+            Assert.True(g.Enabled)
 
             DialogDiary.Press(g.CmdProtect, AddressOf ProtectWith)
+            Assert.True(g.Enabled)
             Dim said As New List(Of String)
             g.TxtFN.Text = "Bob"
             DialogDiary.Press(g.CmdSave, DialogDiary.Reply(said))
@@ -227,15 +257,23 @@ Public Class DialogJobTests
     <Fact>
     Public Sub PasswordEntry_SavedAndReopened_CopyButtonsFillClipboard()
         Using d As New DialogDiary()
-            Dim f = DialogDiary.Open(New FrmPasswordEntry With {.session = d.Session, .myParentID = d.Collection(DBEntry.EnumCollectionType.Password, "Websites").ID})
-            f.TxtTitle.Text = "Mail" : f.TxtUserName.Text = "ada" : f.TxtAcID.Text = "ID-42" : f.TxtPassword.Text = "s3cret!"
-            f.TxtLocation.Text = "https://mail.example" : f.TxtQuestion.Text = "Pet?" : f.TxtAnswer.Text = "Cat" : f.TxtComments.Text = "old box"
-            f.CmbCategory.SelectedIndex = 1
-            Dim category = f.CmbCategory.Text
-            DialogDiary.Press(f.CmdSave)
-            Assert.True(f.boolSuccess)
+            Dim main = d.Main(d.Collection(DBEntry.EnumCollectionType.Password, "Websites").ID)
+            Dim id As String = Nothing, category As String = Nothing
+            Dim saved As Boolean = False
+            Drive(Sub() saved = main.NewPasswordEntry(),
+                  Sub(w)
+                      Dim f = DirectCast(w, FrmPasswordEntry)
+                      f.TxtTitle.Text = "Mail" : f.TxtUserName.Text = "ada" : f.TxtAcID.Text = "ID-42" : f.TxtPassword.Text = "s3cret!"
+                      f.TxtLocation.Text = "https://mail.example" : f.TxtQuestion.Text = "Pet?" : f.TxtAnswer.Text = "Cat" : f.TxtComments.Text = "old box"
+                      f.CmbCategory.SelectedIndex = 1
+                      category = f.CmbCategory.Text
+                      f.CmdSave.PerformClick()
+                      id = f.myEntry.ID
+                  End Sub)
+            Assert.True(saved)
+            Assert.True(main.Enabled, "the main window stays disabled after the password entry's Save")
 
-            Dim g = DialogDiary.Open(New FrmPasswordEntry With {.session = d.Session, .myEntryID = f.myEntry.ID})
+            Dim g = DialogDiary.Open(New FrmPasswordEntry With {.session = d.Session, .myEntryID = id})
             Assert.Equal({"Mail", "ada", "ID-42", "s3cret!", "https://mail.example", "Pet?", "Cat", "old box", category},
                          {g.TxtTitle.Text, g.TxtUserName.Text, g.TxtAcID.Text, g.TxtPassword.Text, g.TxtLocation.Text, g.TxtQuestion.Text, g.TxtAnswer.Text, g.TxtComments.Text, g.CmbCategory.Text})
             Clipboard.SetText("probe")
@@ -254,6 +292,7 @@ Public Class DialogJobTests
         Using d As New DialogDiary()
             Dim note = d.SaveNote("note with files")
             Dim sources As New List(Of String)
+            Dim said As New List(Of String)
             Dim f = DialogDiary.Open(New FrmEntryAttachments With {.session = d.Session, .myEntry = note})
             For Each content In {"first file", "the second, longer file"}
                 Dim src = Path.Combine(d.Folder, content.Length & ".txt")
@@ -264,16 +303,19 @@ Public Class DialogJobTests
                                  Dim a = DirectCast(w, FrmAttachedFile)
                                  a.TxtTitle.Text = content
                                  DialogDiary.Press(a.CmdLocate, DialogDiary.Reply(openPath:=src))
-                                 DialogDiary.Press(a.CmdOK)
+                                 DialogDiary.Press(a.CmdOK, DialogDiary.Reply(said))
                              End Sub)
+                Assert.True(f.Enabled, "the attachments window stays disabled after the attached file's OK")
+                Assert.Contains("File " & Path.GetFileName(src) & " saved successfully.", said.Last())
             Next
             Assert.Equal({"10 bytes", "23 bytes"}, f.LVFiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(2).Text).OrderBy(Function(s) s))
             Assert.Equal(2, d.Entry(note.ID).lTotalAttachedFiles)
 
             Dim exported = Path.Combine(d.Folder, "out.bin")
             f.LVFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "the second, longer file").Selected = True
-            DialogDiary.Press(f.CmdExport, DialogDiary.Reply(savePath:=exported))
+            DialogDiary.Press(f.CmdExport, DialogDiary.Reply(said, savePath:=exported))
             Assert.Equal(File.ReadAllBytes(sources(1)), File.ReadAllBytes(exported))
+            Assert.Contains("File " & exported & " saved successfully.", said.Last())
 
             f.LVFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "first file").Checked = True
             DialogDiary.Press(f.CmdDelete, DialogDiary.Reply())
@@ -336,13 +378,22 @@ Public Class DialogJobTests
             f.Close()
 
             Dim note = d.SaveNote("note to seal")
-            Dim g = DialogDiary.Open(New FrmAESEncrypt With {.session = d.Session, .myEntryID = note.ID})
-            Assert.Equal("note to seal", g.RTBSource.Text)
-            g.TxtPassword.Text = "tool-pass"
-            DialogDiary.Press(g.CmdEncrypt)
-            Dim transformed = g.RTBTransformed.Text
-            DialogDiary.Press(g.CmdSaveAndExit)
-            Assert.True(g.boolSuccess)
+            Dim main = d.Main(note.ID)
+            Dim transformed As String = Nothing, source As String = Nothing
+            Dim saved As Boolean = False
+            Drive(AddressOf main.MnuEncryptText.PerformClick,
+                  Sub(w)
+                      Dim g = DirectCast(w, FrmAESEncrypt)
+                      source = g.RTBSource.Text
+                      g.TxtPassword.Text = "tool-pass"
+                      g.CmdEncrypt.PerformClick()
+                      transformed = g.RTBTransformed.Text
+                      g.CmdSaveAndExit.PerformClick()
+                      saved = g.boolSuccess
+                  End Sub)
+            Assert.Equal("note to seal", source)
+            Assert.True(saved)
+            Assert.True(main.Enabled, "the main window stays disabled after the text tool's Save and exit")
             Assert.Equal(transformed, d.DocText(note.ID))
             Assert.True(d.Entry(note.ID).boolDocumentBlobEncrypted)
         End Using
@@ -352,16 +403,25 @@ Public Class DialogJobTests
     Public Sub ChangePassword_NewOneOpensOldOneNot_AccountInfoSaved()
         Using d As New DialogDiary()
             Dim info = Path.Combine(d.Folder, "account.txt")
+            Dim opened = d.StandInOpener()
+            Dim said As New List(Of String)
             Dim f = DialogDiary.Open(New FrmChangePassword With {.session = d.Session})
             f.TxtPwd.Text = DialogDiary.Pwd
             f.TxtPass1.Text = "N3wSecret"
             f.TxtPass2.Text = "N3wSecret"
-            DialogDiary.Press(f.CmdOK, DialogDiary.Reply(savePath:=info))
+            DialogDiary.Press(f.CmdOK, DialogDiary.Reply(said, savePath:=info))
             Dim text = File.ReadAllText(info)
             Assert.Contains("N3wSecret", text)
             Assert.Contains(d.DiaryFile, text)
+            Assert.Contains("File " & info & " saved successfully.", said.Last())
+            Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(opened), 5000), "the account information did not reach the desktop's opener")
+            Assert.Equal(info, File.ReadAllLines(opened).Single())
             ' Compacting rebuilds the user from the session's password, which must be the new one.
-            Assert.True(cMyMELVONOR.compactDB(d.Session))
+            Dim main = d.Main(Nothing)
+            Assert.True(main.CompactDatabase())
+            Pump(5000, Function() Not Application.OpenForms.OfType(Of FrmPleaseWait)().Any())
+            Assert.True(main.Enabled, "the main window stays disabled after compacting")
+            main.Close()
             Assert.False(d.SignIn(DialogDiary.Pwd))
             Assert.True(d.SignIn("N3wSecret"))
         End Using

@@ -21,10 +21,10 @@ Friend Module DialogKit
 
     ''' <summary>
     ''' Runs work; each of the program's own dialogs that opens is given to script from the message
-    ''' loop and then closed if still open; each message box is answered Yes (or closed). Returns
-    ''' the texts of the message boxes.
+    ''' loop and then closed if still open; each message box is answered Yes (or closed), or other
+    ''' windows are given to other when it is set. Returns the texts of the message boxes.
     ''' </summary>
-    Public Function Drive(work As Action, Optional script As Action(Of Form) = Nothing) As List(Of String)
+    Public Function Drive(work As Action, Optional script As Action(Of Form) = Nothing, Optional other As Action(Of Form) = Nothing) As List(Of String)
         Dim messages As New List(Of String)
         Dim failure As Exception = Nothing
         Modal.Answer(work,
@@ -40,6 +40,8 @@ Friend Module DialogKit
                             End Try
                             If Not f.IsDisposed Then f.Close()
                         End Sub))
+                ElseIf other IsNot Nothing Then
+                    other(f)
                 Else
                     messages.Add(Modal.TextOf(f))
                     Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
@@ -53,12 +55,19 @@ End Module
 
 <Collection("Forms")>
 Public Class VoiceVideoTests
-    ''' <summary>Records about two seconds on the entry with the stand-in microphone and saves it.</summary>
+    ''' <summary>
+    ''' Records about two seconds on the entry with the stand-in microphone, from New in its voice
+    ''' list, and saves it.
+    ''' </summary>
     Private Function RecordVoiceNote(session As TeldeliaDiarySession, entry As DBJournalEntry) As Long
         Dim seconds As Long = -1
-        Dim saved As Boolean = False
-        Drive(Sub() saved = FrmVoiceRecorder.showForm(session, entry, ""),
+        Dim messages = Drive(Sub() FrmEntryVox.showForm(session, entry),
             Sub(f)
+                If TypeOf f Is FrmEntryVox Then
+                    Ctl(Of Button)(f, "CmdNew").PerformClick()
+                    Assert.True(f.Enabled, "the voice list stays disabled after the recorder's Save")
+                    Return
+                End If
                 Ctl(Of RadioButton)(f, "radioButtonWaveIn").Checked = True
                 Ctl(Of TextBox)(f, "TxtTitle").Text = "Morning thoughts"
                 Ctl(Of Button)(f, "CmdRecord").PerformClick()
@@ -69,13 +78,16 @@ Public Class VoiceVideoTests
                 seconds = CLng(Ctl(Of TextBox)(f, "TxtTime").Text)
                 Ctl(Of Button)(f, "CmdSave").PerformClick()
             End Sub)
-        Assert.True(saved)
+        Assert.Contains(messages, Function(m) m.Contains("File Morning thoughts saved successfully."))
         Return seconds
     End Function
 
-    ''' <summary>Opens the entry's voice list and gives it to script.</summary>
+    ''' <summary>Opens the entry's voice list and gives it to script; a recorder it opens is closed with its Close button.</summary>
     Private Sub WithVoxList(session As TeldeliaDiarySession, entry As DBJournalEntry, script As Action(Of FrmEntryVox))
-        Drive(Sub() FrmEntryVox.showForm(session, entry), Sub(f) script(DirectCast(f, FrmEntryVox)))
+        Drive(Sub() FrmEntryVox.showForm(session, entry),
+              Sub(f)
+                  If TypeOf f Is FrmEntryVox Then script(f) Else Ctl(Of Button)(f, "CmdOK").PerformClick()
+              End Sub)
     End Sub
 
     <Fact>
@@ -91,6 +103,9 @@ Public Class VoiceVideoTests
                     For Each item As ListViewItem In Ctl(Of ListView)(vox, "LVVox").Items
                         rows.Add(item.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray())
                     Next
+                    Ctl(Of ListView)(vox, "LVVox").Items(0).Selected = True
+                    Ctl(Of Button)(vox, "CmdEdit").PerformClick()
+                    Assert.True(vox.Enabled, "the voice list stays disabled after the recorder's Close")
                 End Sub)
             Dim row = Assert.Single(rows)
             Assert.Equal("Morning thoughts", row(0))
@@ -178,7 +193,7 @@ Public Class VoiceVideoTests
     End Sub
 
     <Fact>
-    Public Sub VideoClip_IsAttachedExportedAndDeleted()
+    Public Sub VideoClip_IsAttachedExportedPlayedAndDeleted()
         Using d As New DialogDiary()
             Dim session = d.Session
             Dim folder = d.Folder
@@ -188,17 +203,21 @@ Public Class VoiceVideoTests
             Dim rnd As New Random(7)
             rnd.NextBytes(bytes)
             File.WriteAllBytes(clip, bytes)
-            Dim copy = Path.Combine(folder, "beach-copy.mp4")
+            Dim copy = Path.Combine(folder, "beach-copy.mp4"), nowhere = Path.Combine(folder, "missing", "beach.mp4")
+            Dim opened = d.StandInOpener()
             Dim listed As New List(Of String)
             Dim countAfterDelete As Integer = -1
             Dim changed = False
-            Drive(Sub() changed = FrmEntryVideos.showForm(session, entry),
+            Dim messages = Drive(Sub() changed = FrmEntryVideos.showForm(session, entry),
                 Sub(f)
                     Dim videos = DirectCast(f, FrmEntryVideos)
                     Dim list = Ctl(Of ListView)(f, "LVVox")
                     Assert.True(videos.AttachVideo(clip))
                     listed.AddRange(list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
                     Assert.True(videos.ExportVideo(list.Items(0).Tag, copy))
+                    Assert.False(videos.ExportVideo(list.Items(0).Tag, nowhere))
+                    list.Items(0).Selected = True
+                    Ctl(Of Button)(f, "CmdPlay").PerformClick()
                     list.Items(0).Checked = True
                     Ctl(Of Button)(f, "CmdDelete").PerformClick()
                     countAfterDelete = list.Items.Count
@@ -206,6 +225,11 @@ Public Class VoiceVideoTests
             Assert.True(changed)
             Assert.Equal({"beach.mp4"}, listed)
             Assert.Equal(bytes, File.ReadAllBytes(copy))
+            Assert.Contains(messages, Function(m) m.Contains("File " & copy & " saved successfully."))
+            Assert.Contains(messages, Function(m) m.Contains("Failed to save file " & nowhere))
+            Assert.False(File.Exists(nowhere))
+            Assert.True(Threading.SpinWait.SpinUntil(Function() File.Exists(opened), 5000), "Play did not reach the desktop's opener")
+            Assert.Equal(bytes, File.ReadAllBytes(File.ReadAllLines(opened).Single()))
             Assert.Equal(0, countAfterDelete)
         End Using
     End Sub
