@@ -54,6 +54,10 @@ Public Class FrmBlogger
         Me.Dispose()
     End Sub
 
+    Private Sub FrmBlogger_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        CloseForm()
+    End Sub
+
     Private Sub FrmBlogger_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 

@@ -20,6 +20,10 @@ Public Class FrmChangePassword
         Me.Dispose()
     End Sub
 
+    Private Sub FrmChangePassword_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        CloseForm()
+    End Sub
+
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
         If (Me.session.boolSessionIsOpened = False) Then
         Else

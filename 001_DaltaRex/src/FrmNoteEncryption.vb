@@ -45,6 +45,10 @@ Public Class FrmNoteEncryption
         Return
     End Sub
 
+    Private Sub FrmNoteEncryption_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        CloseForm()
+    End Sub
+
     Private Sub FrmNoteEncryption_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
     End Sub

@@ -31,9 +31,10 @@ Public Class BloggerTests
         Dim note = d.SaveNote("Hello from Rome", "trip, rome")
         Dim published As Boolean = False
         Dim blogs As String() = Nothing
+        Dim f As FrmBlogger = Nothing
         Modal.Answer(Sub() published = FrmBlogger.showForm(d.Session, note.ID),
                      Sub(w)
-                         Dim f = DirectCast(w, FrmBlogger)
+                         f = DirectCast(w, FrmBlogger)
                          f.TxtUserID.Text = "ada"
                          f.TxtPassword.Text = "blog-pass"
                          f.CmdConnect.PerformClick()
@@ -44,6 +45,8 @@ Public Class BloggerTests
                      End Sub)
         Assert.Equal({"Travel Notes", "Work Log"}, blogs)
         Assert.True(published)
+        ' Disposed when closed, not left to a finalizer that lays out its owner after exit has begun.
+        Assert.True(f.IsDisposed)
         Dim post = XElement.Load(Directory.GetFiles(Path.Combine(account, "Work Log"), "post-*.xml").Single())
         Dim atom As XNamespace = "http://www.w3.org/2005/Atom"
         Assert.Equal("Day one", post.Element(atom + "title").Value)
