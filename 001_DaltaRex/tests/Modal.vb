@@ -19,7 +19,8 @@ Public Module Modal
                         If answer Is Nothing Then f.Close() Else answer(f)
                     Catch ex As Exception
                         failure = ex
-                        f.Close()
+                        ' Mono ignores Close on a disabled window, so a test that fails there ends instead of waiting.
+                        If f.Enabled Then f.Close() Else f.Dispose()
                     End Try
                 Next
             End Sub

@@ -38,7 +38,8 @@ Friend Module DialogKit
                             Catch ex As Exception
                                 failure = ex
                             End Try
-                            If Not f.IsDisposed Then f.Close()
+                            If f.IsDisposed Then Return
+                            If f.Enabled Then f.Close() Else f.Dispose() ' see Modal.Answer
                         End Sub))
                 ElseIf other IsNot Nothing Then
                     other(f)
