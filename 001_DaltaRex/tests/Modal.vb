@@ -19,8 +19,7 @@ Public Module Modal
                         If answer Is Nothing Then f.Close() Else answer(f)
                     Catch ex As Exception
                         failure = ex
-                        ' Mono ignores Close on a disabled window, so a test that fails there ends instead of waiting.
-                        If f.Enabled Then f.Close() Else f.Dispose()
+                        CloseWindow(f)
                     End Try
                 Next
             End Sub
@@ -32,6 +31,11 @@ Public Module Modal
             timer.Dispose()
         End Try
         If failure IsNot Nothing Then Throw New Exception("A modal window's answer failed", failure)
+    End Sub
+
+    ''' <summary>Mono ignores Close on a disabled window, so one left disabled by a failed test is disposed and the test ends instead of waiting.</summary>
+    Public Sub CloseWindow(f As Form)
+        If f.Enabled Then f.Close() Else f.Dispose()
     End Sub
 
     ''' <summary>The texts of every control of a form, for asserting on what a message box says

@@ -38,8 +38,7 @@ Friend Module DialogKit
                             Catch ex As Exception
                                 failure = ex
                             End Try
-                            If f.IsDisposed Then Return
-                            If f.Enabled Then f.Close() Else f.Dispose() ' see Modal.Answer
+                            If Not f.IsDisposed Then Modal.CloseWindow(f)
                         End Sub))
                 ElseIf other IsNot Nothing Then
                     other(f)
