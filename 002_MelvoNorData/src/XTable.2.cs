@@ -797,6 +797,7 @@ namespace MelvoNor.Data
 
             newObject.MinIndex = MinIndex;
             newObject.MaxIndex = MaxIndex;
+            newObject.Count = Count;
 
             newObject.RecordPersist = RecordPersist;
             newObject.KeyMap = KeyMap;
@@ -883,6 +884,7 @@ namespace MelvoNor.Data
         public void Flush()
         {
             Scheme.Flush();
+            ServiceTable.Flush();
 
             foreach (var table in Cache)
             {
@@ -974,7 +976,7 @@ namespace MelvoNor.Data
                     yield return x;
             }
 
-            yield return new JournalItem(RawFile.Handle, Offset, BitConverter.GetBytes((short)ActiveHeader));
+            yield return new JournalItem(RawFile.Handle, Offset, new[] { ActiveHeader });
         }
 
         public void Commit()

@@ -238,6 +238,28 @@ namespace MelvoNor.Tests
         }
 
         [Fact]
+        public void SnapshotKeepsCountAndJournalReplayLeavesACommittedFileAsItIs()
+        {
+            Create(1, 2, 3);
+            With(engine =>
+            {
+                var table = Entries(engine);
+                var copy = table.Snapshot();
+                Assert.Equal(3UL, copy.Count);
+                copy.Commit();
+                Assert.Equal(3UL, new XTable<long, Entry>(engine.RawFile, copy.Offset).Count);
+
+                // Nothing is modified, so the journal holds only the selector; writing it back
+                // changes no byte.
+                var before = engine.RawFile.Read(0, (int)engine.RawFile.Length);
+                foreach (var item in ((ITransaction)table).Journal())
+                    engine.RawFile.Write(item.Position, item.Data, 0, item.Data.Length);
+                Assert.Equal(before, engine.RawFile.Read(0, (int)engine.RawFile.Length));
+                return 0;
+            });
+        }
+
+        [Fact]
         public void BlobsReservedInTurnDoNotOverlap()
         {
             With(engine =>
