@@ -1,4 +1,4 @@
-Imports MelvoNor.Data
+﻿Imports MelvoNor.Data
 Imports System.IO
 Imports MelvoNor.Files
 Imports System.Text
@@ -370,11 +370,12 @@ JumpFinish:
                         ' raw file and a 200-byte source, it covers bytes 1000 to 1199, and older
                         ' blob bytes are left in place.
                         journalEntry.DocumentBlob = New BlobStream(targetFile, targetFile.Length, journalEntry.documentBlobSource.Length)
-                        CopyStream(journalEntry.documentBlobSource, journalEntry.DocumentBlob)
+                        If Not CopyStream(journalEntry.documentBlobSource, journalEntry.DocumentBlob) Then GoTo jumpFinish
 
                         journalEntry.documentBlobSource.Dispose()
                         journalEntry.documentBlobSource = Nothing
                     Catch ex As Exception
+                        GoTo jumpFinish
                     End Try
                 End If
 
@@ -393,12 +394,13 @@ JumpFinish:
                     Dim fs2 As New MemoryStream(fs.ToArray)
                     Try
                         journalEntry.ContactBlob = New BlobStream(targetFile, targetFile.Length, fs2.Length)
-                        CopyStream(fs2, journalEntry.ContactBlob)
+                        If Not CopyStream(fs2, journalEntry.ContactBlob) Then GoTo jumpFinish
 
                         fs2.Dispose()
                         journalEntry.ContactBlobSource.Dispose()
                         journalEntry.ContactBlobSource = Nothing
                     Catch ex As Exception
+                        GoTo jumpFinish
                     End Try
                 End If
 
@@ -415,12 +417,13 @@ JumpFinish:
                     Dim fs2 As New MemoryStream(fs.ToArray)
                     Try
                         journalEntry.PasswordBlob = New BlobStream(targetFile, targetFile.Length, fs2.Length)
-                        CopyStream(fs2, journalEntry.PasswordBlob)
+                        If Not CopyStream(fs2, journalEntry.PasswordBlob) Then GoTo jumpFinish
 
                         fs2.Dispose()
                         journalEntry.PasswordBlobSource.Dispose()
                         journalEntry.PasswordBlobSource = Nothing
                     Catch ex As Exception
+                        GoTo jumpFinish
                     End Try
                 End If
 

@@ -121,6 +121,12 @@ Public Class DatabaseTests
         Dim target = Path.Combine(tempDir, "export.txt")
         Assert.True(DBJournalEntry.ExportFile(session, stored, target))
         Assert.Equal(Encoding.UTF8.GetBytes(text), File.ReadAllBytes(target))
+        Assert.False(DBJournalEntry.ExportFile(session, stored, Path.Combine(tempDir, "missing", "export.txt")))
+        ' A document save with no source fails and leaves the stored text as it was.
+        stored.NameTitle = "Day 2"
+        Assert.False(DBJournalEntry.InsertUpdate(session, New ArrayList From {stored}, True, False, False, Now))
+        Assert.Equal("Day 1", ByID(session, note.ID).NameTitle)
+        Assert.Equal(text, ReadText(session, ByID(session, note.ID)))
     End Sub
 
     <Fact>
