@@ -325,7 +325,7 @@ Public Class cFormsInput
     ''' </summary>
     Public Shared Function IsValidAsciiMemoTextString(ByVal strText As String) As Boolean
         ' Regular expression pattern for keyboard characters, including tabulators and line breaks.
-        Dim MemoTextAreaRegEx As New Regex("([A-Za-z0-9 \.,\?'" & """" & "!@#\$%\^&\*\(\)-_=\+;:<>\/\\\|\}\{\[\]`~\t\r\n])$")
+        Dim MemoTextAreaRegEx As New Regex("^([A-Za-z0-9 \.,\?'" & """" & "!@#\$%\^&\*\(\)-_=\+;:<>\/\\\|\}\{\[\]`~\t\r\n])+$")
         If MemoTextAreaRegEx.IsMatch(strText) = True Then
             Return True
         Else
@@ -356,7 +356,7 @@ Public Class cFormsInput
     ''' </summary>
     Public Shared Function IsValidAsciiTextString(ByVal strText As String) As Boolean
         ' Checks the text against the regular expression for keyboard characters.
-        If (System.Text.RegularExpressions.Regex.IsMatch(strText, "^[-\w`~!@#$%^&amp;*\(\)+={}|\[\]\\:&quot;;'&lt;&gt;?,.\/ \r\n\t]*$")) Then
+        If (System.Text.RegularExpressions.Regex.IsMatch(strText, "^[-A-Za-z0-9_`~!@#$%^&*\(\)+={}|\[\]\\:"";'<>?,.\/ \r\n\t]*$")) Then
             Return True
         Else
             Return False

@@ -250,9 +250,9 @@ Public Class Number
             ElseIf calculator.Angle.SelectedItem = "grade" Then
                 z.amplitude = z.amplitude * Math.PI / 200
             End If
-            ' A negative Me has amplitude π, and it flips the angle instead of the modulus.
+            ' A negative Me has amplitude π, and it turns the angle by π.
             If Not amplitude = 0 Then
-                z.amplitude = z.amplitude * (-1)
+                z.amplitude = z.amplitude + Math.PI
             End If
             z.rval = z.modulus * Math.Cos(z.amplitude)
             z.rval = Math.Round(z.rval, 14)

@@ -76,6 +76,8 @@ Public Class CalculatorTests
         Ctl(c, "eqls").PerformClick()
         Assert.Equal("0+2i", Ctl(c, "answer").Text)
         Assert.True(expression.Focused, "the keyboard does not go back to the expression after =")
+        ' A negative modulus turns the point by 180 degrees.
+        Assert.Equal("-2", Eval(c, "-2" & sep & "0"))
         Dim mode As ToolStripMenuItem = c.MainMenuStrip.Items(0)
         mode.DropDownItems("PolarToolStripMenuItem").PerformClick()
         Assert.Equal("2" & sep & "90", Eval(c, "2" & sep & "90"))

@@ -103,6 +103,14 @@ Public Class HelpersTests
     End Sub
 
     <Fact>
+    Public Sub KeyboardTextChecksTestEveryCharacter()
+        Assert.True(cFormsInput.IsValidAsciiMemoTextString("Dear diary," & vbCrLf & "a ""quote"" <b>"))
+        Assert.False(cFormsInput.IsValidAsciiMemoTextString("naïve note"))
+        Assert.True(cFormsInput.IsValidAsciiTextString("say ""hi"" <b> & go"))
+        Assert.False(cFormsInput.IsValidAsciiTextString("naïve"))
+    End Sub
+
+    <Fact>
     Public Sub PasswordBoxesAreAcceptedOrRefusedWithAMessage()
         Dim messages As New List(Of String)
         Dim ok1 As Boolean, ok2 As Boolean, ok3 As Boolean
