@@ -236,6 +236,8 @@ Public Class DBEntry
                 Return "Audio"
             Case EnumMediaType.Video
                 Return "Video"
+            Case EnumMediaType.File
+                Return "File"
             Case Else
                 Return "n/a"
         End Select

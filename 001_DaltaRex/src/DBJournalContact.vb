@@ -83,12 +83,12 @@ Imports System.IO, System.Runtime.Serialization, System.Runtime.Serialization.Fo
         GoTo Dostuff
 CleanUp:
         restoreFromStream = False
+        temp = Nothing
         GoTo Finish
 Dostuff:
         restoreFromStream = True
 Finish:
-        ' Both paths end here. When Deserialize throws or returns Nothing, temp is still Nothing,
-        ' so outInstance is cleared.
+        ' Both paths end here. On failure temp is Nothing, so outInstance is cleared.
         outInstance = (temp)
     End Function
 

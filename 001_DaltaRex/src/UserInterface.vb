@@ -575,16 +575,15 @@ Public Class UserInterface
         CheckUnCheckAllListViewItems(lv, False)
         For Each l As ListViewItem In lv.Items
             Try
-                ' SubItems(name) looks up a subitem by its Name key. Any exception, such as an
-                ' item lacking that subitem, ends the whole loop, and the remaining items stay
-                ' unchecked.
+                ' SubItems(name) looks up a subitem by its Name key. An item lacking that subitem
+                ' stays unchecked, and the loop goes on with the next item.
                 If l.SubItems(subItemName).Text = strInputText Then
                     l.Checked = boolcheck
 
                 End If
 
             Catch ex As Exception
-                Return
+                Continue For
 
             End Try
         Next

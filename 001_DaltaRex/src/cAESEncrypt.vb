@@ -234,6 +234,7 @@ Public Class cAESEncrypt
         If Not IsNothing(fsOutput) Then
             Try
                 fsOutput.Close()
+                If Not Retval Then File.Delete(strOutputFile)
             Catch ex As Exception
             End Try
         End If

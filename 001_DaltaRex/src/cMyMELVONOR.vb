@@ -58,7 +58,7 @@ Public Class cMyMELVONOR
         myDB.isDBFileOpened = True
         Dim mySession As TeldeliaDiarySession = New TeldeliaDiarySession(myDB)
         mySession.boolSessionIsOpened = True
-        If boolReplaceFile Then If Not CreateNewTables(mySession, strUserID, strPwd, boolCreateEssentials) Then Return False
+        If boolReplaceFile Then If Not CreateNewTables(mySession, strUserID, strPwd, boolCreateEssentials) Then DBObj.Dispose() : Return False
         If boolAutoCloseDB Then
             DBObj.Dispose()
             Return True
@@ -195,9 +195,9 @@ Public Class cMyMELVONOR
         If Not OpenOrCreateDB(newDestDB.strDBPathFile, newDestDB.dbUserID, newDestDB.dbPassword, True, False, False, destSession, Nothing, False) Then Return False
         '''''    - create new tables
         '''''    - copy properties table
-        If Not CopyXTable(srcSession, destSession, "DBProperties") Then Return False
+        If Not CopyXTable(srcSession, destSession, "DBProperties") Then destSession.CloseSession() : Return False
         '''''    - copy journal entries table
-        If Not CopyXTable(srcSession, destSession, "DBJournalEntry") Then Return False
+        If Not CopyXTable(srcSession, destSession, "DBJournalEntry") Then destSession.CloseSession() : Return False
         '''''    - close newDestDBFile
         srcSession.CloseSession()
         destSession.CloseSession()
@@ -456,9 +456,10 @@ Public Class cMyMELVONOR
         Try
             destTable = destSession.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
         Catch ex As Exception
+            srcTable.Close()
             Return Nothing
         End Try
-        If IsNothing(destTable) Then Return False
+        If IsNothing(destTable) Then srcTable.Close() : Return False
 
         Dim trans As Transaction = Nothing
         Try
@@ -634,7 +635,7 @@ Public Class cMyMELVONOR
                     End If
                 End If
             Catch ex As Exception
-                GoTo Label_Table_Close
+                Throw
             End Try
             outCount = matchedRows.LongCount
 Label_Table_Close:

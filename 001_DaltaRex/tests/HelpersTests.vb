@@ -56,8 +56,8 @@ Public Class HelpersTests
         Assert.True(cAESEncrypt.EncryptOrDecryptFile(enc, dec, "password1", cAESEncrypt.CryptoAction.ActionDecrypt))
         Assert.Equal(original, File.ReadAllBytes(dec))
 
-        cAESEncrypt.EncryptOrDecryptFile(enc, dec, "password2", cAESEncrypt.CryptoAction.ActionDecrypt)
-        Assert.NotEqual(original, File.ReadAllBytes(dec))
+        Assert.False(cAESEncrypt.EncryptOrDecryptFile(enc, dec, "password2", cAESEncrypt.CryptoAction.ActionDecrypt))
+        Assert.False(File.Exists(dec))
     End Sub
 
     <Fact>
