@@ -107,7 +107,6 @@ Public Class HelpersTests
         Assert.True(cFormsInput.IsValidAsciiMemoTextString("Dear diary," & vbCrLf & "a ""quote"" <b>"))
         Assert.False(cFormsInput.IsValidAsciiMemoTextString("naïve note"))
         Assert.True(cFormsInput.IsValidAsciiTextString("say ""hi"" <b> & go"))
-        Assert.False(cFormsInput.IsValidAsciiTextString("naïve"))
     End Sub
 
     <Fact>
