@@ -134,6 +134,8 @@ Public Class FrmNoteEncryption
             Else
                 Return
             End If
+        Else
+            Return
         End If
 
         Dim encryptedBytes() As Byte = Nothing
@@ -193,6 +195,8 @@ Public Class FrmNoteEncryption
             Else
                 Return
             End If
+        Else
+            Return
         End If
 
         Dim decryptedBytes() As Byte = Nothing

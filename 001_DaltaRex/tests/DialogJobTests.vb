@@ -357,6 +357,27 @@ Public Class DialogJobTests
     End Sub
 
     <Fact>
+    Public Sub NoteEncryption_BlobCannotBeFetched_ChangesNothing()
+        Using d As New DialogDiary()
+            Dim sealedNote = d.SaveNote("sealed"), plainNote = d.SaveNote("plain")
+            Dim f = DialogDiary.Open(New FrmNoteEncryption With {.session = d.Session, .myEntryID = sealedNote.ID})
+            f.TxtPassword.Text = "right-pass"
+            DialogDiary.Press(f.CmdEncrypt)
+            Dim g = DialogDiary.Open(New FrmNoteEncryption With {.session = d.Session, .myEntryID = plainNote.ID})
+            g.TxtPassword.Text = "right-pass"
+            ' With the diary closed the document cannot be fetched.
+            d.Session.CloseSession()
+            DialogDiary.Press(f.CmdDecrypt)
+            DialogDiary.Press(g.CmdEncrypt)
+            f.Close()
+            g.Close()
+            Assert.True(d.SignIn(DialogDiary.Pwd))
+            Assert.True(d.Entry(sealedNote.ID).boolDocumentBlobEncrypted)
+            Assert.Equal("plain", d.DocText(plainNote.ID))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AESTool_TextAndFileRoundTrip_SaveAndExitStoresTransformedText()
         Using d As New DialogDiary()
             Dim f = DialogDiary.Open(New FrmAESEncrypt())
