@@ -118,8 +118,7 @@ Public Class FrmPleaseWait
 
         If IsNothing(myCookie) Then
             CloseForm()
-        End If
-        If myCookie.flag = True Then
+        ElseIf myCookie.flag = True Then
             CloseForm()
         End If
     End Sub
