@@ -87,6 +87,8 @@ Public Class FrmNoteEncryption
     End Sub
 
     Private Sub ChkHide_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ChkHide.CheckedChanged
+        ' A multiline box shows no password character, so the box is single-line while hidden.
+        TxtPassword.Multiline = Not ChkHide.Checked
         If ChkHide.Checked Then
             TxtPassword.PasswordChar = "*"
         Else

@@ -352,6 +352,11 @@ Public Class DialogJobTests
             DialogDiary.Press(f.CmdDecrypt)
             Assert.Equal(text, d.DocText(note.ID))
             Assert.False(d.Entry(note.ID).boolDocumentBlobEncrypted)
+
+            ' Hide masks the password (Mono keeps the mask it draws in the text's document).
+            f.ChkHide.Checked = True
+            Dim document = GetType(TextBoxBase).GetField("document", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.TxtPassword)
+            Assert.Equal("*", document.GetType().GetField("password_char", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(document))
             f.Close()
         End Using
     End Sub
