@@ -1,6 +1,6 @@
 Imports NAudio.Wave
 ''' <summary>
-''' Plays a stored voice recording: the record's blob is written to a temp wave file and played.
+''' Plays a voice recording: a stored record's blob, or a recording not saved yet, is written to a temp wave file and played.
 ''' </summary>
 Public Class FrmPlaySound
     Public session As TeldeliaDiarySession = Nothing
@@ -59,6 +59,11 @@ Public Class FrmPlaySound
     ''' unknown ID closes the dialog after a message.
     ''' </summary>
     Public Sub configure()
+        ' Without an ID the temp file already holds the sound (a recording not saved yet).
+        If myMediaID.Length <= 0 Then
+            doPlay()
+            Exit Sub
+        End If
         Dim arrMediaRecords As ArrayList = Nothing
         If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", arrMediaRecords, myMediaID, False) OrElse arrMediaRecords.Count <= 0 Then
             MessageBox.Show(My.Resources.STR_ENTRY_DOESNOTEXISTS, My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)

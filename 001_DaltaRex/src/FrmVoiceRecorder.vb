@@ -307,7 +307,13 @@ Public Class FrmVoiceRecorder
     End Sub
 
     Private Sub CmdPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdPlay.Click
-        ' Plays the stored record by its ID, not the temp file.
-        FrmPlaySound.showForm(session, myMedia.ID)
+        ' A recording not saved yet is played from (a copy of) the temp file, a stored one by its ID.
+        If boolMediaReplaced Then
+            Dim frmPlayer As New FrmPlaySound With {.session = session}
+            cCommonFunctions1.CopyFileToFile(strOutputFile, frmPlayer.strTempFile)
+            frmPlayer.ShowDialog()
+        Else
+            FrmPlaySound.showForm(session, myMedia.ID)
+        End If
     End Sub
 End Class

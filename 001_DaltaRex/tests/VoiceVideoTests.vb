@@ -163,6 +163,30 @@ Public Class VoiceVideoTests
     End Sub
 
     <Fact>
+    Public Sub NewRecording_PlaysFromTheRecorderBeforeSaving()
+        Using d As New DialogDiary()
+            Dim entry = d.SaveNote("Friday")
+            Dim status As String = ""
+            Dim messages = Drive(Sub() FrmVoiceRecorder.showForm(d.Session, entry),
+                Sub(f)
+                    If TypeOf f Is FrmVoiceRecorder Then
+                        Ctl(Of RadioButton)(f, "radioButtonWaveIn").Checked = True
+                        Ctl(Of Button)(f, "CmdRecord").PerformClick()
+                        Pump(1200)
+                        Ctl(Of Button)(f, "CmdStop").PerformClick()
+                        Pump(3000, Function() Ctl(Of Button)(f, "CmdPlay").Enabled)
+                        Ctl(Of Button)(f, "CmdPlay").PerformClick()
+                    Else
+                        Pump(10000, Function() Ctl(Of Label)(f, "LabelStatus").Text = "Playback complete.")
+                        status = Ctl(Of Label)(f, "LabelStatus").Text
+                    End If
+                End Sub)
+            Assert.Empty(messages)
+            Assert.Equal("Playback complete.", status)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PlayingAnUnsavedRecording_TellsTheUser()
         Using d As New DialogDiary()
             Dim session = d.Session
