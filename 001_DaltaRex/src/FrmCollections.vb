@@ -165,7 +165,7 @@ Public Class FrmCollections
             DBJournalEntry.UpdateChildEntriesStatus(Me.session, entry, 0)
             Me.boolSuccess = True
             Dim newNode As New TreeNode(CmbNewCollectionName.Text)
-            newNode.Tag = node.Tag
+            newNode.Tag = node.Name
             newNode.Name = entry.ID
             node.Nodes.Add(newNode)
         Next
