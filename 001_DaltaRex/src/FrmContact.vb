@@ -58,7 +58,9 @@ Public Class FrmContact
         ' With no photo loaded, the media flag is left as it is, so save does not touch the stored
         ' photo.
         If (IsNothing(PicBoxPhotograph.Image)) Then Exit Sub
+        Dim oldImage As Image = PicBoxPhotograph.Image
         PicBoxPhotograph.Image = Nothing
+        oldImage.Dispose()
 
         boolMediaReplaced = True
     End Sub
@@ -80,7 +82,12 @@ Public Class FrmContact
         If (fOpenDlg.ShowDialog() <> Windows.Forms.DialogResult.OK) Then Exit Sub
 
         Try
-            PicBoxPhotograph.Image = Image.FromFile(fOpenDlg.FileName)
+            ' A copy is shown so the file is not kept locked, and the photo it replaces is released.
+            Using fileImage As Image = Image.FromFile(fOpenDlg.FileName)
+                Dim oldImage As Image = PicBoxPhotograph.Image
+                PicBoxPhotograph.Image = New Bitmap(fileImage)
+                If Not IsNothing(oldImage) Then oldImage.Dispose()
+            End Using
             ' The flag is set only after the image loads. A bad file keeps the previous photo and
             ' flag.
             boolMediaReplaced = True
