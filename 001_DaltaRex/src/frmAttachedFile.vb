@@ -114,7 +114,7 @@ Public Class FrmAttachedFile
 
         'first let's test if the journal entry exists
         Dim preCheckList As ArrayList = Nothing
-        If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", preCheckList, myEntry.ID, False) Then
+        If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", preCheckList, myEntry.ID, False) OrElse preCheckList.Count <= 0 Then
             MessageBox.Show("Error: Entry does not exists!", My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         Else
