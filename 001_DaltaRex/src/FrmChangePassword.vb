@@ -98,6 +98,7 @@ Public Class FrmChangePassword
                 MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         End If
+        SaveFileDialog1.Dispose()
     End Sub
 
 End Class
