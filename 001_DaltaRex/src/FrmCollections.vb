@@ -360,7 +360,8 @@ Public Class FrmCollections
     End Sub
 
     Private Sub TreeViewCategories_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TV.AfterLabelEdit
-        If (IsNothing(e.Node)) Then Exit Sub
+        ' A cancelled or unchanged edit carries no label and keeps the name.
+        If (IsNothing(e.Node)) OrElse IsNothing(e.Label) Then Exit Sub
         doEdit(e.Node, e.Node.Name, e.Label)
     End Sub
 
