@@ -4,7 +4,6 @@ using System.Collections.Generic;
 using MelvoNor.Files;
 using MelvoNor.General.Reflection;
 using System.Reflection;
-using System.Linq.Expressions;
 
 namespace MelvoNor.Data
 {
@@ -55,11 +54,11 @@ namespace MelvoNor.Data
         MethodReflector backwardMethodReflectorToIndexFromIndex;
         MethodReflector backwardMethodReflectorToKeyFromKey;
 
-        MethodReflector backwarGroupdMethodReflectorIndex;
-        MethodReflector backwarGroupdMethodReflectorKey;
+        MethodReflector backwardGroupMethodReflectorIndex;
+        MethodReflector backwardGroupMethodReflectorKey;
 
         
-        NestedDefaultPropertyReflector thisIndexMethodReflector;
+        NestedDefaultPropertyReflector indexerReflector;
 
 
         PropertyHelper rowKeyPropertyHelper;
@@ -93,7 +92,7 @@ namespace MelvoNor.Data
         /// </summary>
         public XTable(object xTable)
         {
-            if (xTable == null) throw new ArgumentNullException("table");
+            if (xTable == null) throw new ArgumentNullException("xTable");
 
             this.xTable = xTable;
 
@@ -108,7 +107,7 @@ namespace MelvoNor.Data
             rowRecordPropertyHelper = new PropertyHelper(RowType, "Record");
         }
 
-        #region "X"
+        #region "Indexer"
 
         /// <summary>
         /// The indexer reflector is created lazily and shared by get and set, whichever runs first.
@@ -117,16 +116,16 @@ namespace MelvoNor.Data
         {
             get
             {
-                if (thisIndexMethodReflector == null) thisIndexMethodReflector = new NestedDefaultPropertyReflector(xTableType, string.Empty);
+                if (indexerReflector == null) indexerReflector = new NestedDefaultPropertyReflector(xTableType, string.Empty);
 
-                return thisIndexMethodReflector.GetValue(xTable, key);
+                return indexerReflector.GetValue(xTable, key);
             }
 
             set
             {
-                if (thisIndexMethodReflector == null) thisIndexMethodReflector = new NestedDefaultPropertyReflector(xTableType, string.Empty);
+                if (indexerReflector == null) indexerReflector = new NestedDefaultPropertyReflector(xTableType, string.Empty);
 
-                thisIndexMethodReflector.SetValue(xTable, key, value);
+                indexerReflector.SetValue(xTable, key, value);
             }
         }
 
@@ -208,11 +207,9 @@ namespace MelvoNor.Data
             {
                 MethodInfo methodInfo = xTableType.GetMethod("TryGet", BindingFlags.Instance | BindingFlags.Public);
 
-                Type DelType = typeof(TryGetDelegate<,>);
+                Type delegateType = typeof(TryGetDelegate<,>).MakeGenericType(new Type[] { KeyType, RecordType });
 
-                Type newDelType = DelType.MakeGenericType(new Type[] { KeyType, RecordType });
-
-                tryGetDelegate = Delegate.CreateDelegate(newDelType, xTable, methodInfo, true);
+                tryGetDelegate = Delegate.CreateDelegate(delegateType, xTable, methodInfo, true);
             }
 
             // The array must be kept in a local: DynamicInvoke writes the out value back into
@@ -407,9 +404,9 @@ namespace MelvoNor.Data
 
         public IEnumerable<Row<object, object>> BackwardGroup(byte[] index)
         {
-            if (backwarGroupdMethodReflectorIndex == null) backwarGroupdMethodReflectorIndex = new MethodReflector(xTableType, "BackwardGroup", typeof(byte[]));
+            if (backwardGroupMethodReflectorIndex == null) backwardGroupMethodReflectorIndex = new MethodReflector(xTableType, "BackwardGroup", typeof(byte[]));
 
-            var enumerable = (IEnumerable)backwarGroupdMethodReflectorIndex.CallFunc(xTable, index);
+            var enumerable = (IEnumerable)backwardGroupMethodReflectorIndex.CallFunc(xTable, index);
 
             foreach (object xRow in enumerable)
             {
@@ -431,9 +428,9 @@ namespace MelvoNor.Data
 
         public IEnumerable<Row<object, object>> BackwardGroup(object key)
         {
-            if (backwarGroupdMethodReflectorKey == null) backwarGroupdMethodReflectorKey = new MethodReflector(xTableType, "BackwardGroup", KeyType);
+            if (backwardGroupMethodReflectorKey == null) backwardGroupMethodReflectorKey = new MethodReflector(xTableType, "BackwardGroup", KeyType);
 
-            var enumerable = (IEnumerable)backwarGroupdMethodReflectorKey.CallFunc(xTable, key);
+            var enumerable = (IEnumerable)backwardGroupMethodReflectorKey.CallFunc(xTable, key);
 
             foreach (object xRow in enumerable)
             {
@@ -696,11 +693,7 @@ namespace MelvoNor.Data
         {
             get
             {
-                Type rowType = typeof(Row<,>);
-
-                Type newRowType = rowType.MakeGenericType(new Type[] { KeyType, RecordType });
-
-                return newRowType;
+                return typeof(Row<,>).MakeGenericType(new Type[] { KeyType, RecordType });
             }
         }
     }

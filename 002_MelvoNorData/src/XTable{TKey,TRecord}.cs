@@ -9,7 +9,7 @@ using MelvoNor.Persist;
 namespace MelvoNor.Data
 {
     /// <summary>
-    /// Provides a table consisting of many F? tables. 
+    /// Provides a table consisting of many FTables, one for each key length.
     /// </summary>
     public class XTable<TKey, TRecord> : ITransaction, IEnumerable<Row<TKey, TRecord>>
     {
@@ -184,8 +184,8 @@ namespace MelvoNor.Data
         }
 
         /// <summary>
-        /// Sub-tables indexed by depth (key length). Packet grows the array when a deeper table is
-        /// loaded.
+        /// Sub-tables indexed by depth (key length). PutInCache grows the array when a deeper table
+        /// is loaded.
         /// </summary>
         FTable<TKey, TRecord>[] Cache = new FTable<TKey, TRecord>[8]; 
         /// <summary>
@@ -194,7 +194,7 @@ namespace MelvoNor.Data
         LinkedList<FTable<TKey, TRecord>.Link> SharedCache = new LinkedList<FTable<TKey, TRecord>.Link>();
 
         /// <summary>
-        /// Stores
+        /// Maps each key length (depth) to the offset of its sub-table.
         /// </summary>
         /// <value>tables count = scheme.Count + 1</value>  
         FTable<uint, ulong> Scheme;
@@ -276,11 +276,11 @@ namespace MelvoNor.Data
 
             // Fixed layout: the journal table sits just after the header, the scheme 257 bytes
             // after the journal, and the service table 257 bytes after the scheme.
-            Scheme = new FTable<uint, ulong>(RawFile, table.Offset + 257);
+            Scheme = new FTable<uint, ulong>(RawFile, table.Offset + table.SystemSize);
             // Scheme maps key length to the file offset of that length's sub-table.
             Scheme.Depth = 4;
 
-            ServiceTable = new FTable<TKey, TRecord>(RawFile, Scheme.Offset + 257);
+            ServiceTable = new FTable<TKey, TRecord>(RawFile, Scheme.Offset + Scheme.SystemSize);
         }
 
         /// <summary>
@@ -364,7 +364,7 @@ namespace MelvoNor.Data
                     Count += table.Count - count;
                 }
 
-                //remove hell
+                //the depths in between
                 var firstDepth = (uint)firstIndex.Length + 1U;
                 var lastDepth = (uint)lastIndex.Length - 1U;
 
@@ -451,14 +451,14 @@ namespace MelvoNor.Data
         {
             record = default (TRecord);
 
-            var direntIndex = KeyMap.Direct(key);
+            var index = KeyMap.Direct(key);
 
-            var table = Retrieve((uint)direntIndex.Length, false);
+            var table = Retrieve((uint)index.Length, false);
 
             if (table == null)
                 return false;
 
-            return table.TryGet(direntIndex, out record);
+            return table.TryGet(index, out record);
         }
 
         public TRecord TryGetDefault(TKey key, TRecord defaultRecord)
@@ -548,9 +548,9 @@ namespace MelvoNor.Data
                 if (index.Length >= MaxIndex.Length)
                     return null;
 
-                var arr = new byte[index.Length + 1];
+                var longerIndex = new byte[index.Length + 1];
 
-                return FindNext(arr);
+                return FindNext(longerIndex);
             }
            
             return FindNext(index);
@@ -562,20 +562,20 @@ namespace MelvoNor.Data
 
             // Decrement underflows only from all zeros. The previous candidate is then the largest
             // shorter index, which is all 0xFF, one byte shorter.
-            var hasOverflow = index.Decrement();
+            var hasUnderflow = index.Decrement();
 
-            if (hasOverflow)
+            if (hasUnderflow)
             {
                 // No index shorter than MinIndex's length is scanned.
                 if (index.Length <= MinIndex.Length)
                     return null;
 
-                var arr = new byte[index.Length - 1];
+                var shorterIndex = new byte[index.Length - 1];
 
-                for (int i = 0; i < arr.Length; i++)
-                    arr[i] = 0xff;
+                for (int i = 0; i < shorterIndex.Length; i++)
+                    shorterIndex[i] = 0xff;
                 
-                return FindPrev(arr);
+                return FindPrev(shorterIndex);
             }
             
             return FindPrev(index);
@@ -814,7 +814,7 @@ namespace MelvoNor.Data
                 // The snapshot's sub-tables share the new table's cache, not this one's.
                 newTable.Cache = newObject.SharedCache;
 
-                newObject.Packet(newTable.Depth, newTable);
+                newObject.PutInCache(newTable.Depth, newTable);
                 newObject.Scheme[newTable.Depth] = newTable.Offset;
             }
 
@@ -865,15 +865,15 @@ namespace MelvoNor.Data
             table.recordPersist = RecordPersist;
             table.Cache = SharedCache;
 
-            Packet(depth, table);
+            PutInCache(depth, table);
 
             return table;
         }
 
-        void Packet(uint depth, FTable<TKey, TRecord> table)
+        void PutInCache(uint depth, FTable<TKey, TRecord> table)
         {
             if (depth >= (uint)Cache.Length)
-                Array.Resize<FTable<TKey, TRecord>>(ref Cache, (int)depth + 1);
+                Array.Resize(ref Cache, (int)depth + 1);
 
             Cache[depth] = table;
         }
@@ -1052,8 +1052,8 @@ namespace MelvoNor.Data
             table.Clear();
             table.Commit();
 
-            Scheme = new FTable<uint, ulong>(RawFile, table.Offset + 257);
-            ServiceTable = new FTable<TKey, TRecord>(RawFile, Scheme.Offset + 257);
+            Scheme = new FTable<uint, ulong>(RawFile, table.Offset + table.SystemSize);
+            ServiceTable = new FTable<TKey, TRecord>(RawFile, Scheme.Offset + Scheme.SystemSize);
 
             Cache = new FTable<TKey, TRecord>[Cache.Length];
             SharedCache.Clear();
