@@ -1,4 +1,3 @@
-Imports MelvoNor4
 ''' <summary>
 ''' Collection manager form
 ''' </summary>

@@ -3,10 +3,6 @@ Imports System.Security.Cryptography
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
-Imports MelvoNor4.General.Persistency
-Imports MelvoNor4.General.Extensions
-Imports MelvoNor4.Database
-Imports MelvoNor4.WaterfallTree
 
 
 #End Region 'IMPORTS
