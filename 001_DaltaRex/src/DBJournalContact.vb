@@ -49,13 +49,13 @@ Imports System.IO, System.Runtime.Serialization, System.Runtime.Serialization.Fo
     ''' Any exception yields False instead of propagating. The stream may then hold a partial
     ''' record.
     ''' </summary>
-    Public Shared Function serializeToStream(ByRef classobj As DBJournalContact, ByRef srcStream As Stream) As Boolean
+    Public Shared Function serializeToStream(ByRef classobj As DBJournalContact, ByRef destStream As Stream) As Boolean
         serializeToStream = False
         Try
             Dim formatter As BinaryFormatter = New BinaryFormatter()
-            formatter.Serialize(srcStream, classobj)
+            formatter.Serialize(destStream, classobj)
             ' Flush pushes buffered bytes to the underlying store before success is reported.
-            srcStream.Flush()
+            destStream.Flush()
             serializeToStream = True
         Catch ex As Exception
             serializeToStream = False
@@ -80,12 +80,12 @@ Imports System.IO, System.Runtime.Serialization, System.Runtime.Serialization.Fo
             GoTo CleanUp
         End Try
 
-        GoTo Dostuff
+        GoTo Success
 CleanUp:
         restoreFromStream = False
         temp = Nothing
         GoTo Finish
-Dostuff:
+Success:
         restoreFromStream = True
 Finish:
         ' Both paths end here. On failure temp is Nothing, so outInstance is cleared.

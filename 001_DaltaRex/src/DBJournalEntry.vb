@@ -82,8 +82,8 @@ Partial Public Class DBJournalEntry
             Return False
         End Try
         ' 65536 * 16 = 1,048,576 and 65536 * 160 = 10,485,760.
-        table.BlockCapacity = CInt(65536 * 16)
-        table.CacheCapacity = CInt(65536 * 160)
+        table.BlockCapacity = 65536 * 16
+        table.CacheCapacity = 65536 * 160
 
         Try
             ' Both commits run before the essentials are created, because InsertUpdate reopens the
@@ -107,8 +107,6 @@ Partial Public Class DBJournalEntry
     End Function
 
     Public Shared Function createEssentialEntries(ByRef session As TeldeliaDiarySession, ByRef srcTable As XTable(Of Long, DBJournalEntry)) As Boolean
-        Dim bool_ReturnValue As Boolean = False
-
         If CheckDBSession(session) = False Then
             Return False
         End If
@@ -117,8 +115,7 @@ Partial Public Class DBJournalEntry
         createEssentialCollections(session, srcTable, EnumCategoryType.PictureGallery, EnumCollectionType.PictureGallery, TeldeliaDiaryDBSessionConfiguration.EssentialPicturesCategories, TeldeliaDiaryDBSessionConfiguration.EssentialPicturesCollections)
         createEssentialCollections(session, srcTable, EnumCategoryType.Password, EnumCollectionType.Password, TeldeliaDiaryDBSessionConfiguration.EssentialPasswordsCategories, TeldeliaDiaryDBSessionConfiguration.EssentialPasswordsCollections)
 
-        bool_ReturnValue = True
-        Return bool_ReturnValue
+        Return True
     End Function
 
     Public Shared Sub createEssentialCollections(ByRef session As TeldeliaDiarySession, ByRef srcTable As XTable(Of Long, DBJournalEntry), categoryType As EnumCategoryType, collectionType As EnumCollectionType, ByRef inputCategories As String(), ByRef inputCollections As String())
@@ -257,7 +254,6 @@ JumpFinish:
             ' The contact blob reads through this table's raw file.
             inputEntry.ContactBlob.File = table.RawFile
 
-            Dim targetStream As New MemoryStream
             Dim tmpContact As DBJournalContact = Nothing
             If DBJournalContact.restoreFromStream(inputEntry.ContactBlob, tmpContact) = False Then
                 bool_returnValue = False
@@ -296,7 +292,6 @@ JumpFinish:
             ' The password blob reads through this table's raw file.
             inputEntry.PasswordBlob.File = table.RawFile
 
-            Dim targetStream As New MemoryStream
             Dim tmpPassword As DBPasswordEntry = Nothing
             If DBPasswordEntry.restoreFromStream(inputEntry.PasswordBlob, tmpPassword) = False Then
                 bool_returnValue = False
@@ -340,7 +335,6 @@ JumpFinish:
 
         Dim rowKey As Long
         Try
-            Dim Count As Long = 0
             ' Each item is cast to DBJournalEntry. Any other item type throws and the call returns
             ' False.
             For Each journalEntry As DBJournalEntry In arrayEntries
@@ -428,7 +422,6 @@ JumpFinish:
                 End If
 
                 table(rowKey) = journalEntry
-                Count = Count + 1
             Next
             ' All rows in the batch are committed in one transaction after the loop. A throw
             ' anywhere in the loop skips the commit and returns False.
@@ -505,8 +498,6 @@ jumpFinish2:
         Try
             Dim tmpEntry As DBJournalEntry = Nothing
 
-            Dim Count As Long = 0
-
             For Each sitem As String In arrayEntryIDs
                 ' Empty IDs are skipped.
                 If sitem.Length <= 0 Then Continue For
@@ -534,12 +525,11 @@ jumpFinish2:
                         End If
                     End If
                     Try
-                        ' A failed delete is ignored but still counted.
+                        ' A failed delete is ignored.
                         table.Delete(rowKey)
                     Catch ex As Exception
 
                     End Try
-                    Count += 1
                 Else
                     If boolTrash Then
                         tmpEntry.boolInTrash = True
@@ -550,7 +540,6 @@ jumpFinish2:
                         tmpEntry.setDeletionDateTime(New Date)
                     End If
                     table(rowKey) = tmpEntry
-                    Count += 1
                 End If
             Next
 
@@ -572,9 +561,9 @@ jumpFinish2:
     Public Shared Function UpdateChildEntriesStatus(ByRef session As TeldeliaDiarySession, ByRef inputEntry As DBJournalEntry, Optional lTotalProtectedEntriesFound As Long = 0)
         Dim tmpArray As New ArrayList
 
-        Dim c1 As Long = 0
-        Dim c2 As Long = 0
-        Dim c4 As Long = 0
+        Dim lAttachedMediaCount As Long = 0
+        Dim lAttachedFilesCount As Long = 0
+        Dim lChildEntriesCount As Long = 0
 
         ' total files count...
         Gather(session, Nothing, False,
@@ -582,33 +571,33 @@ jumpFinish2:
                True, Nothing,
                False, False, False,
                inputEntry.ID, True,
-               0, False, c2, True, False,
+               0, False, lAttachedFilesCount, True, False,
                DBEntry.EnumCategoryType.Notebook,
                False, DBEntry.EnumCollectionType.Notebook, False, False)
         ' total multimedia count
         Gather(session, Nothing, False, DBEntry.EnumEntryType.Multimedia,
                True, Nothing, False, False, False,
-               inputEntry.ID, True, 0, False, c1, True, False, DBEntry.EnumCategoryType.Notebook,
+               inputEntry.ID, True, 0, False, lAttachedMediaCount, True, False, DBEntry.EnumCategoryType.Notebook,
                False, DBEntry.EnumCollectionType.Notebook, False, False)
 
         ' total count
         Gather(session, Nothing, True, DBEntry.EnumEntryType.Document,
                True, Nothing,
                False, False, False,
-               inputEntry.ID, True, 0, False, c4, True, False, DBEntry.EnumCategoryType.Notebook,
+               inputEntry.ID, True, 0, False, lChildEntriesCount, True, False, DBEntry.EnumCategoryType.Notebook,
                False, DBEntry.EnumCollectionType.Notebook, False, False)
 
         ' protected entries count
-        Dim lcountData As Long = 0
+        Dim lProtectedEntriesCount As Long = 0
         ' This is the same query as the total count with the final flag set. Its result feeds the
         ' protected total.
         Gather(session, Nothing, True, DBEntry.EnumEntryType.Document,
                True, Nothing, False, False, False,
-        inputEntry.ID, True, 0, False, lcountData, True, False, DBEntry.EnumCategoryType.Notebook,
+        inputEntry.ID, True, 0, False, lProtectedEntriesCount, True, False, DBEntry.EnumCategoryType.Notebook,
                False, DBEntry.EnumCollectionType.Notebook, False, True)
 
         ' The protected total includes whatever was passed in from the child levels.
-        inputEntry.setStatusValues(c2, c1, c4, lTotalProtectedEntriesFound + lcountData)
+        inputEntry.setStatusValues(lAttachedFilesCount, lAttachedMediaCount, lChildEntriesCount, lTotalProtectedEntriesFound + lProtectedEntriesCount)
         tmpArray.Add(inputEntry)
         If InsertUpdate(session, tmpArray, False, False, False, Nothing) Then
             ' The upward walk stops at an entry with an empty ParentID or when the parent lookup
@@ -621,7 +610,7 @@ jumpFinish2:
                     ' count to what came from below. A leaf call with 0 that finds 2 stores 2 and
                     ' passes 2 up. A parent that finds 1 then stores 3 and passes 3 to its parent.
                     ' Only the first match in tmpArray2 is used.
-                    UpdateChildEntriesStatus(session, tmpArray2(0), lTotalProtectedEntriesFound + lcountData)
+                    UpdateChildEntriesStatus(session, tmpArray2(0), lTotalProtectedEntriesFound + lProtectedEntriesCount)
                 End If
             End If
         Else

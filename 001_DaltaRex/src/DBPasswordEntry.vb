@@ -22,13 +22,13 @@ Public Class DBPasswordEntry
     ''' <summary>
     ''' Any serialization error is swallowed and reported as False.
     ''' </summary>
-    Public Shared Function serializeToStream(ByRef classobj As DBPasswordEntry, ByRef srcStream As Stream) As Boolean
+    Public Shared Function serializeToStream(ByRef classobj As DBPasswordEntry, ByRef destStream As Stream) As Boolean
         Dim result As Boolean = False
 
         Try
             Dim bf As New BinaryFormatter
-            bf.Serialize(srcStream, classobj)
-            srcStream.Flush()
+            bf.Serialize(destStream, classobj)
+            destStream.Flush()
             result = True
         Catch ex As Exception
             result = False

@@ -25,7 +25,7 @@ Public Class TeldeliaDiarySession
     ''' </summary>
     Public Function setNewLiveDB(ByRef inputcMyDB As CMyDB) As Boolean
 
-        '' 1. Try with the new data from the input.
+        '' Try with the new data from the input.
         If IsNothing(inputcMyDB) Then Return False
         If IsNothing(inputcMyDB.dbObject) Then Return False
 
@@ -337,9 +337,9 @@ Public Class cFormsInput
     ''' "" and "-5" fail.
     ''' </summary>
     Public Shared Function IsNumericString(ByVal inputData As String) As Boolean
-        Dim regex2Valid As New Regex("^\d+$")
-        Dim matches2 As Match = regex2Valid.Match(inputData)
-        If matches2.Success Then
+        Dim objRegExp As New Regex("^\d+$")
+        Dim objMatch As Match = objRegExp.Match(inputData)
+        If objMatch.Success Then
             Return True
         End If
         Return False

@@ -157,7 +157,6 @@ Public Class cMyMELVONOR
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function CreateNewTables(ByRef session As TeldeliaDiarySession, strUserID As String, strPwd As String, boolCreateEssentials As Boolean) As Boolean
-        Dim flag As Boolean = False
 
         'Create tables proper in the newly formatted database
         If Not cMyMELVONOR.CheckDBSession(session) Then Return False
@@ -188,9 +187,9 @@ Public Class cMyMELVONOR
     ''' <param name="srcSession"></param>
     ''' <remarks></remarks>
     Public Shared Function compactDB(ByRef srcSession As TeldeliaDiarySession) As Boolean
-        Dim intDestDBfilePath As String = cCommonFunctions1.GenerateWindowsTempPathFilename(False)
-        Dim intSrcDBfilePath As String = srcSession.myDB.strDBPathFile
-        Dim newDestDB As CMyDB = New CMyDB(intDestDBfilePath, srcSession.myDB.dbPassword)
+        Dim strDestDBPathFile As String = cCommonFunctions1.GenerateWindowsTempPathFilename(False)
+        Dim strSrcDBPathFile As String = srcSession.myDB.strDBPathFile
+        Dim newDestDB As CMyDB = New CMyDB(strDestDBPathFile, srcSession.myDB.dbPassword)
         Dim destSession As TeldeliaDiarySession = Nothing
         If Not OpenOrCreateDB(newDestDB.strDBPathFile, newDestDB.dbUserID, newDestDB.dbPassword, True, False, False, destSession, Nothing, False) Then Return False
         '''''    - create new tables
@@ -204,12 +203,12 @@ Public Class cMyMELVONOR
         destSession = Nothing
 
         '''''    - copy source db, which acts as a backup for the newDestDBFile, to the temp folder
-        If Not cCommonFunctions1.CopyFileToFolder(intSrcDBfilePath, cCommonFunctions1.GetWindowsTempFolderPath()) Then Return False
-        If Not cCommonFunctions1.MoveFileToFile(intDestDBfilePath, intSrcDBfilePath) Then
-            cCommonFunctions1.MoveFileToFile(cCommonFunctions1.GetWindowsTempFolderPath() + New IO.FileInfo(intSrcDBfilePath).Name, intSrcDBfilePath)
+        If Not cCommonFunctions1.CopyFileToFolder(strSrcDBPathFile, cCommonFunctions1.GetWindowsTempFolderPath()) Then Return False
+        If Not cCommonFunctions1.MoveFileToFile(strDestDBPathFile, strSrcDBPathFile) Then
+            cCommonFunctions1.MoveFileToFile(cCommonFunctions1.GetWindowsTempFolderPath() + New IO.FileInfo(strSrcDBPathFile).Name, strSrcDBPathFile)
             Return False
         End If
-        newDestDB = New CMyDB(intSrcDBfilePath, srcSession.myDB.dbPassword)
+        newDestDB = New CMyDB(strSrcDBPathFile, srcSession.myDB.dbPassword)
         If Not OpenOrCreateDB(newDestDB.strDBPathFile, newDestDB.dbUserID, newDestDB.dbPassword, False, False, True, destSession, Nothing, True) Then Return False
         srcSession = destSession
         Return True
@@ -238,7 +237,7 @@ Public Class cMyMELVONOR
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function CopyXTableToNewDB(ByRef session As TeldeliaDiarySession, path As String, inputLocaterName As String,
+    Public Shared Function CopyXTableToNewDB(ByRef session As TeldeliaDiarySession, path As String, inputLocatorName As String,
                                          Optional ByVal dbType As DBProperties.DatabaseType = DBProperties.DatabaseType.AllPurpose,
                                          Optional boolReturnSession As Boolean = False,
                                         Optional ByRef outputSession As TeldeliaDiarySession = Nothing) As Boolean
@@ -259,7 +258,7 @@ Public Class cMyMELVONOR
 
         If Not cMyMELVONOR.InsertEntriesInDB(newSession, "DBProperties", arrEntries, Nothing) Then
             flag = False
-        ElseIf Not cMyMELVONOR.CopyXTable(session, newSession, inputLocaterName) Then
+        ElseIf Not cMyMELVONOR.CopyXTable(session, newSession, inputLocatorName) Then
             flag = False
         Else
             If boolReturnSession Then
@@ -273,7 +272,7 @@ Public Class cMyMELVONOR
     End Function
     ''' <summary>
     ''' Inserts new entries to a newly created database 
-    ''' at a given path and locater. 
+    ''' at a given path and locator. 
     ''' This is called as a complete operation, 
     ''' unlike the method otherwise returning a session object.
     ''' A DBtype property of the same as that would be created for the new DB. 
@@ -281,11 +280,11 @@ Public Class cMyMELVONOR
     ''' Currently set to an object of default value.
     ''' Returns true or false appropriately.
     ''' Creates a new passed db object and stores 
-    ''' passed entries into inputLocaterName. 
+    ''' passed entries into inputLocatorName. 
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function InsertEntriesInNewDB(path As String, inputLocaterName As String, ByRef arrayEntries As ArrayList,
+    Public Shared Function InsertEntriesInNewDB(path As String, inputLocatorName As String, ByRef arrayEntries As ArrayList,
                                          Optional ByVal dbType As DBProperties.DatabaseType = DBProperties.DatabaseType.AllPurpose,
                                          Optional boolReturnSession As Boolean = False,
                                         Optional ByRef outputSession As TeldeliaDiarySession = Nothing) As Boolean
@@ -306,7 +305,7 @@ Public Class cMyMELVONOR
 
         If Not cMyMELVONOR.InsertEntriesInDB(newSession, "DBProperties", arrEntries, Nothing) Then
             flag = False
-        ElseIf Not cMyMELVONOR.InsertEntriesInDB(newSession, inputLocaterName, arrayEntries, Nothing) Then
+        ElseIf Not cMyMELVONOR.InsertEntriesInDB(newSession, inputLocatorName, arrayEntries, Nothing) Then
             flag = False
         Else
             If boolReturnSession Then
@@ -324,23 +323,23 @@ Public Class cMyMELVONOR
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function InsertEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef arrayEntries As ArrayList, Optional ByRef CreationDateTime As Date = Nothing) As Boolean
+    Public Shared Function InsertEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef arrayEntries As ArrayList, Optional ByRef CreationDateTime As Date = Nothing) As Boolean
         Dim flag As Boolean = False
         If Not cMyMELVONOR.CheckDBSession(session) Then Return Nothing
         If IsNothing(arrayEntries) Then Return Nothing
 
         Dim Table As XTable = Nothing
         Try
-            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             Return Nothing
         End Try
         If IsNothing(Table) Then Return False
         Try
             For Each objEntry As Object In arrayEntries ' PUT THE CORRECT OBJECT BASED ON ARRAYLIST OR OTHER 
-                Dim ID1 As String = ""
-                Dim convertedKey As Long = cMyMELVONOR.GetNewValidXTableKey(ID1, objEntry.ID)
-                objEntry.ID = ID1
+                Dim newID As String = ""
+                Dim convertedKey As Long = cMyMELVONOR.GetNewValidXTableKey(newID, objEntry.ID)
+                objEntry.ID = newID
                 objEntry.setCreationModifyDateTime(CreationDateTime, Date.Now)
                 objEntry.myRowKey = convertedKey
                 Table.Item(convertedKey) = objEntry
@@ -359,19 +358,19 @@ Public Class cMyMELVONOR
     ''' with the session info as basis.
     ''' </summary>
     ''' <param name="session"></param>
-    ''' <param name="inputLocaterName"></param>
+    ''' <param name="inputLocatorName"></param>
     ''' <param name="arrayEntries"></param>
     ''' <param name="CreationDateTime"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function UpdateEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef arrayEntries As ArrayList, Optional ByRef CreationDateTime As Date = Nothing) As Boolean
+    Public Shared Function UpdateEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef arrayEntries As ArrayList, Optional ByRef CreationDateTime As Date = Nothing) As Boolean
         Dim flag As Boolean = False
         If Not cMyMELVONOR.CheckDBSession(session) Then Return Nothing
         If IsNothing(arrayEntries) Then Return Nothing
 
         Dim Table As XTable = Nothing
         Try
-            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -401,23 +400,23 @@ Public Class cMyMELVONOR
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function InsertUpdateEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef arrayEntries As ArrayList, Optional ByVal CreationDateTime As Date = Nothing) As Boolean
+    Public Shared Function InsertUpdateEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef arrayEntries As ArrayList, Optional ByVal CreationDateTime As Date = Nothing) As Boolean
         Dim flag As Boolean = False
         If Not cMyMELVONOR.CheckDBSession(session) Then Return Nothing
         If IsNothing(arrayEntries) Then Return Nothing
 
         Dim Table As XTable = Nothing
         Try
-            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             Return Nothing
         End Try
         If IsNothing(Table) Then Return False
         Try
             For Each objEntry As Object In arrayEntries ' PUT THE CORRECT OBJECT BASED ON ARRAYLIST OR OTHER 
-                Dim ID1 As String = ""
-                Dim convertedKey As Long = cMyMELVONOR.GetNewValidXTableKey(ID1, objEntry.ID)
-                objEntry.ID = ID1
+                Dim newID As String = ""
+                Dim convertedKey As Long = cMyMELVONOR.GetNewValidXTableKey(newID, objEntry.ID)
+                objEntry.ID = newID
                 objEntry.myRowKey = convertedKey
                 objEntry.setCreationModifyDateTime(CreationDateTime, Date.Now)
                 Table.Item(objEntry.myRowKey) = objEntry
@@ -432,15 +431,15 @@ Public Class cMyMELVONOR
         Return flag
     End Function
     ''' <summary>
-    ''' Copies the 'inputLocaterName' table/locater from 'srcSession' 
+    ''' Copies the 'inputLocatorName' table/locator from 'srcSession' 
     ''' into  destSession as passed params. 
     ''' </summary>
     ''' <param name="srcSession"></param>
     ''' <param name="destSession"></param>
-    ''' <param name="inputLocaterName"></param>
+    ''' <param name="inputLocatorName"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function CopyXTable(ByRef srcSession As TeldeliaDiarySession, ByRef destSession As TeldeliaDiarySession, inputLocaterName As String) As Boolean
+    Public Shared Function CopyXTable(ByRef srcSession As TeldeliaDiarySession, ByRef destSession As TeldeliaDiarySession, inputLocatorName As String) As Boolean
         Dim flag As Boolean = False
         If Not cMyMELVONOR.CheckDBSession(srcSession) Then Return Nothing
         If Not cMyMELVONOR.CheckDBSession(destSession) Then Return Nothing
@@ -448,13 +447,13 @@ Public Class cMyMELVONOR
         Dim srcTable As XTable = Nothing
         Dim destTable As XTable = Nothing
         Try
-            srcTable = srcSession.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            srcTable = srcSession.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             Return Nothing
         End Try
         If IsNothing(srcTable) Then Return False
         Try
-            destTable = destSession.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            destTable = destSession.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             srcTable.Close()
             Return Nothing
@@ -468,28 +467,19 @@ Public Class cMyMELVONOR
                 blobStream.File = srcTable.RawFile
                 If blobStream.Length > 0 Then
                     srcRow.Record.DocumentBlob = New BlobStream(destTable.RawFile, destTable.RawFile.Length, blobStream.Length)
-                    Dim tmpStreamFrom As System.IO.Stream = blobStream
-                    Dim tmpStreamTo As System.IO.Stream = srcRow.Record.DocumentBlob
-                    cCommonFunctions1.CopyStream(tmpStreamFrom, tmpStreamTo)
-                    srcRow.Record.DocumentBlob = tmpStreamTo
+                    cCommonFunctions1.CopyStream(blobStream, srcRow.Record.DocumentBlob)
                 End If
                 blobStream = srcRow.Record.ContactBlob
                 blobStream.File = srcTable.RawFile
                 If blobStream.Length > 0 Then
                     srcRow.Record.ContactBlob = New BlobStream(destTable.RawFile, destTable.RawFile.Length, blobStream.Length)
-                    Dim tmpStreamFrom As System.IO.Stream = blobStream
-                    Dim tmpStreamTo As System.IO.Stream = srcRow.Record.ContactBlob
-                    cCommonFunctions1.CopyStream(tmpStreamFrom, tmpStreamTo)
-                    srcRow.Record.ContactBlob = tmpStreamTo
+                    cCommonFunctions1.CopyStream(blobStream, srcRow.Record.ContactBlob)
                 End If
                 blobStream = srcRow.Record.PasswordBlob
                 blobStream.File = srcTable.RawFile
                 If blobStream.Length > 0 Then
                     srcRow.Record.PasswordBlob = New BlobStream(destTable.RawFile, destTable.RawFile.Length, blobStream.Length)
-                    Dim tmpStreamFrom As System.IO.Stream = blobStream
-                    Dim tmpStreamTo As System.IO.Stream = srcRow.Record.PasswordBlob
-                    cCommonFunctions1.CopyStream(tmpStreamFrom, tmpStreamTo)
-                    srcRow.Record.PasswordBlob = tmpStreamTo
+                    cCommonFunctions1.CopyStream(blobStream, srcRow.Record.PasswordBlob)
                 End If
                 destTable.Item(srcRow.Record.myRowKey) = srcRow.Record
             Next
@@ -512,12 +502,12 @@ Public Class cMyMELVONOR
     ''' </summary>
     ''' <param name="session">Current DB session if any. This is the anchor for
     ''' the whole DB</param>
-    ''' <param name="inputLocaterName">locater name to look up for rows to be deleted</param>
+    ''' <param name="inputLocatorName">locator name to look up for rows to be deleted</param>
     ''' <param name="ID">Parent ID (or ID) to be searched</param>
     ''' <returns>True on successful deletion, False on error
     ''' or if session doesn't exist</returns>
     ''' <remarks></remarks>
-    Public Shared Function Delete(ByRef session As TeldeliaDiarySession, inputLocaterName As String,
+    Public Shared Function Delete(ByRef session As TeldeliaDiarySession, inputLocatorName As String,
                                   Optional ByVal ID As String = "",
                                   Optional boolSearchParentID As Boolean = True) As Boolean
         Dim flag As Boolean
@@ -526,7 +516,7 @@ Public Class cMyMELVONOR
         flag = False
         Dim table As XTable = Nothing
         Try
-            table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -563,13 +553,13 @@ Public Class cMyMELVONOR
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function DeleteEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef arrayEntries As ArrayList) As Boolean
+    Public Shared Function DeleteEntriesInDB(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef arrayEntries As ArrayList) As Boolean
         Dim flag As Boolean = False
         If Not cMyMELVONOR.CheckDBSession(session) Then Return Nothing
         If IsNothing(arrayEntries) Then Return Nothing
         Dim Table As XTable = Nothing
         Try
-            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            Table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
         Catch ex As Exception
             Return Nothing
         End Try
@@ -595,27 +585,27 @@ Public Class cMyMELVONOR
     End Function
     ''' <summary>
     ''' Stores a count of all rows found in a table 
-    ''' queried under the given session and inputLocater.
+    ''' queried under the given session and inputLocator.
     ''' If parentID is empty, sets a count of all rows found in a table 
-    ''' under the given session and inputLocater, else
+    ''' under the given session and inputLocator, else
     ''' sets a count of all rows found in a table 
-    ''' under the given session and inputLocater matching the parentID given
+    ''' under the given session and inputLocator matching the parentID given
     ''' Returns False if error or if required table does not exist
     ''' Returns True on success code 
     ''' </summary>
     ''' <param name="session"></param>
-    ''' <param name="inputLocaterName"></param>
+    ''' <param name="inputLocatorName"></param>
     ''' <param name="outCount">empty variable to store output</param>
     ''' <param name="parentID">relation ID to be matched. 
-    ''' If omitted, counts all elements in given locater</param>
+    ''' If omitted, counts all elements in given locator</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function CountEntries(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef outCount As Long, Optional ByVal parentID As String = "") As Boolean
+    Public Shared Function CountEntries(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef outCount As Long, Optional ByVal parentID As String = "") As Boolean
         Dim flag As Boolean = False
         If Not cMyMELVONOR.CheckDBSession(session) Then Return Nothing
         Dim table As XTable = Nothing
         Try
-            table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            table = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
             If IsNothing(table) Then Return False
         Catch ex As Exception
             Return Nothing
@@ -649,18 +639,18 @@ Label_Table_Close:
     End Function
     ''' <summary>
     ''' Gather all that would match the passed ID
-    ''' from a table denoted by the passed locater string 
+    ''' from a table denoted by the passed locator string 
     ''' in the DB denoted by the pass session.
     ''' The session if passed, acts as the anchor to the actual DB. 
-    ''' The inputLocaterName denotes the data table within the DB 
+    ''' The inputLocatorName denotes the data table within the DB 
     ''' under which entries are searched by convention, 
     ''' or else empty entries will be recorded. 
     ''' Returns True if entries are found, else False
     ''' </summary>
     ''' <param name="session">Current DB session if any. This is the anchor for
     ''' the whole DB</param>
-    ''' <param name="inputLocaterName">locater name to look up for matching or duplicate entries</param>
-    ''' <param name="outputArray">Contain matched entry Objects from the inputLocaterName locater 
+    ''' <param name="inputLocatorName">locator name to look up for matching or duplicate entries</param>
+    ''' <param name="outputArray">Contain matched entry Objects from the inputLocatorName locator 
     ''' in the DB under the current session.</param>
     ''' <param name="boolSearchParentID">if TRUE, searches (and gathers) matching 
     ''' Parent IDs(in the case of database having both parent and child rows) and 
@@ -670,7 +660,7 @@ Label_Table_Close:
     ''' <returns>True if entries are found, False if not or if session is 
     ''' not valid</returns>
     ''' <remarks></remarks>
-    Public Shared Function GatherEntriesFromDBExt(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef outputArray As ArrayList, Optional ByVal ID As String = "", Optional boolSearchParentID As Boolean = True) As Boolean
+    Public Shared Function GatherEntriesFromDBExt(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef outputArray As ArrayList, Optional ByVal ID As String = "", Optional boolSearchParentID As Boolean = True) As Boolean
 
 
         Dim arrayEntries As New ArrayList
@@ -680,7 +670,7 @@ Label_Table_Close:
         Dim flag As Boolean = False
         Dim entriesTable As XTable = Nothing
         Try
-            entriesTable = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            entriesTable = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
             If IsNothing(entriesTable) Then Return False
         Catch ex As Exception
             Return False
@@ -720,18 +710,18 @@ Label_Table_Close:
         Return flag
     End Function
     ''' <summary>
-    ''' Gathers entries from a table denoted by the passed locater string
+    ''' Gathers entries from a table denoted by the passed locator string
     ''' in the DB denoted by the pass session.
     ''' The session, if passed, acts as the anchor to the actual DB. 
-    ''' The inputLocaterName denotes the data table within the DB under which entries are searched by convention, 
+    ''' The inputLocatorName denotes the data table within the DB under which entries are searched by convention, 
     ''' or else empty entries will be recorded. 
     ''' Also passes correct session parameters depending on passed boolIgnoreTrashEntries vs boolOnlyTrashEntries.
     ''' Returns True if entries are found, else False
     ''' </summary>
     ''' <param name="session">Current DB session if any. This is the anchor for
     ''' the whole DB</param>
-    ''' <param name="inputLocaterName">locater name to look up for entries</param>
-    ''' <param name="outputArray">Contain matched entry Objects from the inputLocaterName locater 
+    ''' <param name="inputLocatorName">locator name to look up for entries</param>
+    ''' <param name="outputArray">Contain matched entry Objects from the inputLocatorName locator 
     ''' in   DB under the current session.</param>
     ''' <param name="boolIgnoreTrashEntries">default set to false, 
     ''' just to offer a choice to ignore all entries with subscript boolInTrash property of entry </param>
@@ -741,7 +731,7 @@ Label_Table_Close:
     ''' <returns>True if entries are found, False if not or if session is 
     ''' not valid</returns>
     ''' <remarks></remarks>
-    Public Shared Function GatherEntriesFromDB(ByRef session As TeldeliaDiarySession, inputLocaterName As String, ByRef outputArray As ArrayList, boolIgnoreTrashEntries As Boolean, boolOnlyTrashEntries As Boolean) As Boolean
+    Public Shared Function GatherEntriesFromDB(ByRef session As TeldeliaDiarySession, inputLocatorName As String, ByRef outputArray As ArrayList, boolIgnoreTrashEntries As Boolean, boolOnlyTrashEntries As Boolean) As Boolean
 
 
         Dim arrayEntries As New ArrayList
@@ -751,7 +741,7 @@ Label_Table_Close:
         Dim flag As Boolean = False
         Dim entriesTable As XTable = Nothing
         Try
-            entriesTable = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocaterName))
+            entriesTable = session.myDB.dbObject.Scheme.OpenXTable(New Locator(inputLocatorName))
             If IsNothing(entriesTable) Then Return False
         Catch ex As Exception
             Return False
