@@ -12,10 +12,8 @@ Public Class UserInterface
 
 
         'Get the dimensions of the form.
-        Dim frmHeight As Int32 = inputForm.Width
-        ' frmHeight holds the width and frmWidth the height, so Left below uses the width. For
-        ' example, (1920 - 800) / 2 = 560.
-        Dim frmWidth As Int32 = inputForm.Height
+        Dim frmWidth As Int32 = inputForm.Width
+        Dim frmHeight As Int32 = inputForm.Height
 
         'Get the screen.
         Dim currentScreen As Screen = Screen.PrimaryScreen
@@ -25,9 +23,9 @@ Public Class UserInterface
         Dim screenWidth As Integer = currentScreen.Bounds.Width
 
         'Position the form.
-        inputForm.Left = (screenWidth - frmHeight) / 2
+        inputForm.Left = (screenWidth - frmWidth) / 2
         ' The division gives a Double, which is rounded to whole pixels on assignment.
-        inputForm.Top = (screenHeight - frmWidth) / 2
+        inputForm.Top = (screenHeight - frmHeight) / 2
     End Sub
     ''' <summary>
     ''' Shows me all the controls in a given IList
@@ -150,21 +148,15 @@ Public Class UserInterface
                         Dim found As TreeNode = FindPathInTreeView(treeView, folders(0))
                         If IsNothing(found) Then
                             'Not found by name root found by path/key
-                            found = New TreeNode(folders(0))
-                            found.Name = folders(0)
-                            found.Tag = folders(0)
                             addedNode = treeView.Nodes.Add(folders(0), folders(0))
                         Else
                             addedNode = found
                         End If
                     Else
                         'serch in added root for the rest nodes
-                        Dim thispath As String = addedNode.FullPath.ToString & "\" & folders(i)
+                        Dim thispath As String = addedNode.FullPath & "\" & folders(i)
                         Dim found As TreeNode = FindPathInTreeView(treeView, thispath)
                         If IsNothing(found) Then
-                            found = New TreeNode(folders(i))
-                            found.Name = folders(i)
-                            found.Tag = folders(i)
                             addedNode = addedNode.Nodes.Add(thispath, folders(i))
                         Else
                             addedNode = found
@@ -187,7 +179,7 @@ Public Class UserInterface
     End Function
 
     ''' <summary>
-    ''' Gets all treeview nodes include the children. set the bool flag true to retrive selected nodes only.
+    ''' Gets all treeview nodes include the children. set the bool flag true to retrive checked nodes only.
     ''' </summary>
     ''' <param name="treeView">Treeview control to get the nodes from.</param>
     ''' <param name="boolgetCheckedNodes">Bool flag to toggle if checked nodes only requiered, default value=false</param>
@@ -213,11 +205,10 @@ Public Class UserInterface
         Return nr
     End Function
     ''' <summary>
-    ''' Recurcive function that gets all subproperty/node  of a parent
-    ''' Invoke GetTreeViewAllChildren(n,nr)
+    ''' Gets all children of a parent node, recursively.
     ''' </summary>
-    ''' <param name="ParentNode">Parent node</param>
-    ''' <param name="nodes">Target Arraylist filled with all parents children recurcively by ref</param>
+    ''' <param name="parentNode">Parent node</param>
+    ''' <returns>Arraylist of the parent's children</returns>
     ''' <remarks></remarks>
     Public Shared Function GetTreeViewChildren(parentNode As TreeNode) As ArrayList
         Dim nr As New ArrayList
@@ -300,7 +291,7 @@ Public Class UserInterface
         treeView.EndUpdate()
     End Sub
 
-    '''<same as above but uses the textview control directly>
+    ''' <summary>Populates the treeview from an XML file.</summary>
     '''<param name="XMLFilepath">Path of the XML file to be read</param>
     '''<param name="kcTreeview">The treeview that is to be populated</param>
 
@@ -366,8 +357,8 @@ Public Class UserInterface
 
     End Sub
 
-    '''<same as the above features but converts the complete treeview into parsable XMl string>
-    '''<param name="kcTreeview">The treeview to be blanked</param>
+    ''' <summary>Converts the complete treeview into a parsable XML string.</summary>
+    '''<param name="kcTreeview">The treeview to be converted</param>
 
     Public Function kcTree2XMLString(ByVal kcTreeview As TreeView) As StringBuilder
 
@@ -404,12 +395,10 @@ Public Class UserInterface
         Next
 
         ' InnerXml includes the XML declaration and has no indentation.
-        Dim kcXMLString As New StringBuilder(kcXMLDoc.InnerXml)
-
-        Return kcXMLString
+        Return New StringBuilder(kcXMLDoc.InnerXml)
 
     End Function
-    '''<same as the above feature but recursive on the child nodes>
+    ''' <summary>Writes the child nodes into the XML node, recursively.</summary>
     '''
     Private Sub SaveChildNodes(ByVal XMLNode As XmlNode, ByVal ParentNode As TreeNode, ByVal XMLDoc As XmlDocument)
 
@@ -513,7 +502,7 @@ Public Class UserInterface
 
         ' When nothing matches, this blank node is returned instead of Nothing, so callers must
         ' compare its Text with the search value rather than test for Nothing.
-        Dim frmTreeNode As New TreeNode
+        Dim resultNode As New TreeNode
 
         If (Node.Text = forKeyVAl) Then
             Return Node
@@ -522,14 +511,14 @@ Public Class UserInterface
             ' The search covers this node, then its first child's subtree, then the following
             ' siblings, so it also walks siblings of the start node, unlike FindNode. Each sibling
             ' adds a recursion level, so 1000 siblings nest 1000 calls.
-            frmTreeNode = SearchTree(Node.FirstNode, forKeyVAl)
+            resultNode = SearchTree(Node.FirstNode, forKeyVAl)
         End If
-        If ((frmTreeNode.Text <> forKeyVAl) _
+        If ((resultNode.Text <> forKeyVAl) _
                     And (Not Node.NextNode Is Nothing)) Then
-            frmTreeNode = SearchTree(Node.NextNode, forKeyVAl)
+            resultNode = SearchTree(Node.NextNode, forKeyVAl)
         End If
 
-        Return frmTreeNode
+        Return resultNode
 
     End Function
 

@@ -43,9 +43,9 @@ Public Class cAESEncrypt
                 If Not compareBytes(hashGiven, hash) Then
                     Throw New CryptographicException("Message hash incorrect.")
                 End If
-                Dim data2 As Byte() = New Byte(data.Length - HASH_SIZE - 1) {}
-                Buffer.BlockCopy(data, HASH_SIZE, data2, 0, data2.Length)
-                Return data2
+                Dim plainText As Byte() = New Byte(data.Length - HASH_SIZE - 1) {}
+                Buffer.BlockCopy(data, HASH_SIZE, plainText, 0, plainText.Length)
+                Return plainText
             End Using  'decryptor
         End Using  'aes
     End Function
@@ -90,7 +90,7 @@ Public Class cAESEncrypt
         Return hash
     End Function
 
-#Region "EXPLAINATION FOR THE CODE ABOVE"
+#Region "File encryption with a key and IV from the password"
     ''' <summary>
     ''' Creates a 256 bit unique key based on your password.
     ''' </summary>
@@ -139,6 +139,11 @@ Public Class cAESEncrypt
         Return bytIV        'Return your IV! 
     End Function
 
+    Public Enum CryptoAction
+        ActionEncrypt = 1
+        ActionDecrypt = 2
+    End Enum
+
     ''' <summary>
     ''' Purpose : This function Encrypts or Decrypts a File.
     ''' Inputs  : The input must be done with strings for input and output file, 
@@ -147,11 +152,6 @@ Public Class cAESEncrypt
     '''           EX: cAESEncrypt.EncryptOrDecryptFile("C:\temp\InputFile.txt", "C:\temp\output.enc", "Password",cAESEncrypt.CryptoAction.ActionEncrypt) 
     '''           -or- Encrypts C:\temp\InputFile.txt to C:\temp\output.enc Using the password Password.
     ''' </summary>
-    Public Enum CryptoAction
-        ActionEncrypt = 1
-        ActionDecrypt = 2
-    End Enum
-
     Public Shared Function EncryptOrDecryptFile(ByVal strInputFile As String, ByVal strOutputFile As String, ByVal strPassword As String, ByVal Direction As CryptoAction) As Boolean
         If strPassword.Length = 0 Then
             Return False
@@ -180,14 +180,14 @@ Public Class cAESEncrypt
             fsOutput = New FileStream(strOutputFile, FileMode.OpenOrCreate, FileAccess.Write)
             fsOutput.SetLength(0)
 
-            Dim bytBuffer As Byte() = New Byte(4096) {}
             ' Hold a Block of Bytes for Processing.
-            Dim lngBytesProcessed As Long = 0
+            Dim bytBuffer As Byte() = New Byte(4096) {}
             ' Running Count of Bytes Processed.
+            Dim lngBytesProcessed As Long = 0
+            ' The Input Files Length.
             Dim lngFileLength As Long = fsInput.Length
-            ' The Input Files Lengt.
-            Dim intBytesInCurrentBlock As Integer
             ' Current Bytes Being Processed.
+            Dim intBytesInCurrentBlock As Integer
             Dim csCryptoStream As CryptoStream = Nothing
 
             Dim Cryptic As New RijndaelManaged()
