@@ -3,22 +3,23 @@ Imports System.Threading
 
 
 ''' <summary>
-''' Structure MyWaitWindowCookie
-''' Structures used to pass state to and from methods
+''' Class MyWaitWindowCookie
+''' State passed to and from methods
 ''' </summary>
-Public Class MyWaitWindowCookie 'This could be a structure but what we 
+'This could be a structure but what we 
+' need here is a reference type, as we don't want it making copies. 
+Public Class MyWaitWindowCookie
     Public Name As String = ""
-    ' need here is a reference type, as we don't want it making copies. 
-    Public flag As Boolean = False
+    Public boolCloseRequested As Boolean = False
     Public myWaitWindow As Windows.Forms.Form = Nothing
 
     ' Parameterless constructor
     Public Sub New()
     End Sub
 
-    Public Sub New(strName As String, boolFlag As Boolean)
+    Public Sub New(strName As String, boolCloseRequested As Boolean)
         Name = strName
-        flag = boolFlag
+        Me.boolCloseRequested = boolCloseRequested
     End Sub
 
 End Class
@@ -47,8 +48,8 @@ Public Class cWaitWindow
         ' The form is created here but shown on the new thread, which then serves its messages.
         Dim newProgressForm As FrmPleaseWait = New FrmPleaseWait()
 
-        ' We need to pass state around as we need a bool flag to determine if the 
-        ' new UI thread wait form is open.
+        ' We need to pass state around as we need a bool flag to ask the 
+        ' new UI thread wait form to close.
         Dim newWindowCookie As New MyWaitWindowCookie("QuarodorWaitWindowCookie" & System.Guid.NewGuid.ToString, False)
         newWindowCookie.myWaitWindow = newProgressForm
         newProgressForm.myCookie = newWindowCookie
@@ -87,13 +88,13 @@ Public Class cWaitWindow
 
 
     ''' <summary>
-    ''' A final "Completed..." status is sent before flag is set to True. The pause gives the form
-    ''' thread time to react to the flag.
+    ''' A final "Completed..." status is sent before boolCloseRequested is set to True. The pause
+    ''' gives the form thread time to react to it.
     ''' </summary>
     Public Shared Function DisposeFormPleaseWaitWindow(ByRef myCookie As MyWaitWindowCookie)
         If IsNothing(myCookie) Then Return False
         UpdateWaitWindowStatus(myCookie, 0, 0, "Completed...")
-        myCookie.flag = True
+        myCookie.boolCloseRequested = True
         System.Threading.Thread.Sleep(100)
         Return True
     End Function

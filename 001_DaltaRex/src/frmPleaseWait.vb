@@ -4,12 +4,9 @@ Public Class FrmPleaseWait
     Public Sub UpdateStatusControls(ByVal lPercent As Long, ByVal lProgressValue As Long, _
                                     ByVal strStatusText As String, ByVal boolResetInitialize As Boolean, _
                                     ByVal lProgressMaxValue As Long, Optional ByVal strFormPosition As String = "")
-        Dim lTextBoxLen As Integer
-        Dim obj As Form
         If Me.IsDisposed = True Then
             Exit Sub
         End If
-        lTextBoxLen = TextBoxStatus.TextLength
         If strStatusText.Length > 0 Then
             TextBoxStatus.AppendText(DateTime.Now.ToShortDateString & ": " _
                                      & DateTime.Now.ToLongTimeString & ":- " & strStatusText & vbCrLf _
@@ -18,8 +15,7 @@ Public Class FrmPleaseWait
             TextBoxStatus.ScrollToCaret()
         End If
         If strFormPosition.Length > 0 Then
-            obj = Me
-            cCommonFunctions1.PositionFormInScreen(obj, strFormPosition)
+            cCommonFunctions1.PositionFormInScreen(Me, strFormPosition)
         End If
         If boolResetInitialize = True Then
             LabelPercent.Text = "0 %"
@@ -86,9 +82,7 @@ Public Class FrmPleaseWait
     End Sub
 
     Private Sub FrmPleaseWait_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim obj As Form
-        obj = Me
-        cCommonFunctions1.PositionFormInScreen(obj, "CENTERRANDOM")
+        cCommonFunctions1.PositionFormInScreen(Me, cWaitWindow.WaitWindowPosition.CENTERRANDOM)
     End Sub
 
     Private Sub StartStopTimer(ByVal boolStart As Boolean)
@@ -112,13 +106,13 @@ Public Class FrmPleaseWait
     End Sub
 
     ''' <summary>
-    ''' Polled every 10 ms; the caller closes the window by setting myCookie.flag to True.
+    ''' Polled every 10 ms; the caller closes the window by setting myCookie.boolCloseRequested to True.
     ''' </summary>
     Private Sub Timer2_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer2.Tick
 
         If IsNothing(myCookie) Then
             CloseForm()
-        ElseIf myCookie.flag = True Then
+        ElseIf myCookie.boolCloseRequested = True Then
             CloseForm()
         End If
     End Sub
