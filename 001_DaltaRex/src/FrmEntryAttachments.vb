@@ -81,7 +81,7 @@ Public Class FrmEntryAttachments
     Public Sub AddLVFilesEntry(ByRef inputEntry As DBJournalEntry)
         Dim newItem As New ListViewItem(inputEntry.NameTitle)
         newItem.SubItems.Add(inputEntry.StoredFilename)
-        newItem.SubItems.Add(SetBytes(inputEntry.StoredFileLength))
+        newItem.SubItems.Add(FormatBytes(inputEntry.StoredFileLength))
         newItem.SubItems.Add(inputEntry.CreationDateTime.ToLongDateString & "; " & inputEntry.CreationDateTime.ToLongTimeString)
         newItem.SubItems.Add(inputEntry.LastModificationDateTime.ToLongDateString & "; " & inputEntry.LastModificationDateTime.ToLongTimeString)
         ' Tag holds the entry ID. Edit, export and delete read it to find the stored record.

@@ -61,7 +61,7 @@ Public Class FrmEntryVideos
     Public Sub AddLVVideoEntry(ByRef inputEntry As DBJournalEntry)
         Dim lvItem As New ListViewItem(inputEntry.NameTitle)
         lvItem.SubItems.Add(inputEntry.Description)
-        lvItem.SubItems.Add(cCommonFunctions1.SetBytes(inputEntry.StoredFileLength))
+        lvItem.SubItems.Add(cCommonFunctions1.FormatBytes(inputEntry.StoredFileLength))
         lvItem.SubItems.Add(inputEntry.CreationDateTime.ToLongDateString & "; " & inputEntry.CreationDateTime.ToLongTimeString)
         lvItem.SubItems.Add(inputEntry.LastModificationDateTime.ToLongDateString & "; " & inputEntry.LastModificationDateTime.ToLongTimeString)
         ' The ID in Tag is what edit, delete, export and play use to re-read the record.

@@ -240,7 +240,7 @@ Public Module cCommonFunctions1
 
 #Region "Texts and user interface"
     ''' <summary>A readable size, e.g. "1.5 MB"; "" for a negative (unknown) size.</summary>
-    Public Function SetBytes(ByVal lBytes As Long) As String
+    Public Function FormatBytes(ByVal lBytes As Long) As String
         If lBytes < 0 Then Return ""
         Dim units As String() = {"bytes", "KB", "MB", "GB", "TB"}
         Dim value As Double = lBytes

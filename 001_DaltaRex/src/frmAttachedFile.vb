@@ -74,7 +74,7 @@ Public Class FrmAttachedFile
             TxtTitle.Text = myFile.NameTitle
             TxtDescription.Text = myFile.Description
             TxtPath.Text = myFile.StoredFilename
-            LabelFileSize.Text = cCommonFunctions1.SetBytes(myFile.StoredFileLength)
+            LabelFileSize.Text = cCommonFunctions1.FormatBytes(myFile.StoredFileLength)
         End If
     End Sub
 
@@ -83,7 +83,7 @@ Public Class FrmAttachedFile
         ' Cancelling the picker keeps the previous path, size and replace flag.
         If ofnFile.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         TxtPath.Text = ofnFile.FileName
-        LabelFileSize.Text = cCommonFunctions1.SetBytes(cCommonFunctions1.GetFileSize(ofnFile.FileName))
+        LabelFileSize.Text = cCommonFunctions1.FormatBytes(cCommonFunctions1.GetFileSize(ofnFile.FileName))
         'replace the source stream in the source object
         boolMediaReplaced = True
 
