@@ -151,9 +151,9 @@ tryagain:
             guidResults(i) = Guid.NewGuid().ToString().Replace("-", "")
         Next
 
-        Dim rt As RandomSequence
+        Dim rndObj As RandomSequence
 
-        rt = New RandomSequence(32)
+        rndObj = New RandomSequence(32)
 
         ' Len of the Long return variable gives its size in bytes, 8, so the key always has 8
         ' characters.
@@ -164,7 +164,7 @@ tryagain:
             ndx.Dispose()
 
             Dim key1 As Integer = extractIxChars(0)
-            Dim key2 As Integer = rt.NextValue
+            Dim key2 As Integer = rndObj.NextValue
             Dim values1 = (From c In guidResults(key1) Order By GetNextInt32(ncrypto))
             guidResults(key1) = New String(values1.ToArray()) ''preshuffle
             guidResults(key1) = New String(values1.ToArray()) ''preshuffle
@@ -197,17 +197,16 @@ tryagain:
     Public Shared Function GenerateQuickRandomLongKey(Optional ByRef outputKey As String = Nothing) As Long
         Dim holdReturn As String
 tryagain:
-        Dim guidResults As String = Guid.NewGuid().ToString().Replace("-", "")
+        Dim guidString As String = Guid.NewGuid().ToString().Replace("-", "")
         holdReturn = ""
-        Dim rt As RandomSequence
-        rt = New RandomSequence(32)
+        Dim rndObj As RandomSequence
+        rndObj = New RandomSequence(32)
         ' Len of the Long return variable is 8, so the key has 8 characters.
         For i = 0 To Len(GenerateQuickRandomLongKey) - 1
-            Dim key2 As Integer = rt.NextValue
-            Dim values1 = (From c In guidResults Order By key2)
-            Dim upperString = guidResults.ToUpper
+            Dim key2 As Integer = rndObj.NextValue
+            Dim upperString = guidString.ToUpper
             If MyUniqueKeyGenerator.Random(-100, +100) < 0 Then
-                holdReturn += guidResults.Chars(key2)
+                holdReturn += guidString.Chars(key2)
             Else
                 holdReturn += upperString.Chars(key2)
             End If
@@ -228,10 +227,10 @@ tryagain:
     ''' Only the first of the four bytes is used, so the result is 0 to 255.
     ''' </summary>
     Public Shared Function GetNextInt32(ByRef rnd As RNGCryptoServiceProvider) As Integer
-        Dim randomInt = New Byte(3) {}
+        Dim randomBytes = New Byte(3) {}
 
-        rnd.GetBytes(randomInt)
-        Return Convert.ToInt32(randomInt(0))
+        rnd.GetBytes(randomBytes)
+        Return Convert.ToInt32(randomBytes(0))
     End Function
 
     ''' <summary>
@@ -240,8 +239,7 @@ tryagain:
     ''' </summary>
     Public Shared Function GenerateUniqueInt128Number() As BigInteger
         Dim uniqueGuid As System.Guid = System.Guid.NewGuid()
-        Dim value As BigInteger = New BigInteger(uniqueGuid.ToByteArray())
-        Return value
+        Return New BigInteger(uniqueGuid.ToByteArray())
     End Function
 
     ''' <summary>
@@ -249,6 +247,6 @@ tryagain:
     ''' </summary>
     Public Shared Function GenerateUniqueByteLimitNumber() As Integer
         Dim value As Byte = Guid.NewGuid().ToByteArray()(0)
-        Return Int32.Parse(value)
+        Return value
     End Function
 End Class
