@@ -39,7 +39,7 @@ Partial Class FrmCollections
         Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UncheckChildCollectionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator14 = New System.Windows.Forms.ToolStripSeparator()
         Me.DeleteCollectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CmdRefresh = New System.Windows.Forms.Button()
@@ -138,8 +138,8 @@ Partial Class FrmCollections
         'CMenuCollections
         '
         Me.CMenuCollections.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.CMenuCollections.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.ToolStripMenuItem1, Me.ToolStripSeparator10, Me.ToolStripMenuItem4, Me.ToolStripMenuItem5, Me.ToolStripSeparator13, Me.ToolStripMenuItem6, Me.ToolStripSeparator2, Me.ToolStripSeparator14, Me.DeleteCollectionToolStripMenuItem})
-        Me.CMenuCollections.Name = "CMenuCategories"
+        Me.CMenuCollections.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.ToolStripMenuItem1, Me.ToolStripSeparator10, Me.ToolStripMenuItem4, Me.ToolStripMenuItem5, Me.ToolStripSeparator13, Me.ToolStripMenuItem6, Me.UncheckChildCollectionsToolStripMenuItem, Me.ToolStripSeparator14, Me.DeleteCollectionToolStripMenuItem})
+        Me.CMenuCollections.Name = "CMenuCollections"
         Me.CMenuCollections.Size = New System.Drawing.Size(323, 232)
         '
         'ToolStripMenuItem2
@@ -182,11 +182,11 @@ Partial Class FrmCollections
         Me.ToolStripMenuItem6.Size = New System.Drawing.Size(322, 30)
         Me.ToolStripMenuItem6.Text = "Check all child collections"
         '
-        'ToolStripSeparator2
+        'UncheckChildCollectionsToolStripMenuItem
         '
-        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
-        Me.ToolStripSeparator2.Size = New System.Drawing.Size(322, 30)
-        Me.ToolStripSeparator2.Text = "Uncheck all child collections"
+        Me.UncheckChildCollectionsToolStripMenuItem.Name = "UncheckChildCollectionsToolStripMenuItem"
+        Me.UncheckChildCollectionsToolStripMenuItem.Size = New System.Drawing.Size(322, 30)
+        Me.UncheckChildCollectionsToolStripMenuItem.Text = "Uncheck all child collections"
         '
         'ToolStripSeparator14
         '
@@ -320,7 +320,7 @@ Partial Class FrmCollections
     Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UncheckChildCollectionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents DeleteCollectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TxtCollectionName As System.Windows.Forms.TextBox

@@ -9,13 +9,13 @@ Public Class FrmCollections
     ''' </summary>
     ''' <remarks></remarks>
     Public parentRootForm As System.Windows.Forms.Form = Nothing
+    Public session As TeldeliaDiarySession = Nothing
+    Public myCollectionType As DBEntry.EnumCollectionType = DBEntry.EnumCollectionType.Notebook
+    Public myParentCategoryID As String = ""
     ''' <summary>
     ''' Set to True by any successful insert, rename or delete. showForm returns it once the dialog
     ''' closes.
     ''' </summary>
-    Public session As TeldeliaDiarySession = Nothing
-    Public myCollectionType As DBEntry.EnumCollectionType = DBEntry.EnumCollectionType.Notebook
-    Public myParentCategoryID As String = ""
     Public boolSuccess As Boolean = False
     ''' <summary>
     ''' Show this dialog after initializing the value inside it
@@ -57,7 +57,7 @@ Public Class FrmCollections
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub FrmInsertCategory_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmCollections_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         CloseForm()
     End Sub
 
@@ -67,7 +67,7 @@ Public Class FrmCollections
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub FrmInsertCategory_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmCollections_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
     End Sub
@@ -198,7 +198,7 @@ Public Class FrmCollections
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub FrmInsertCategory_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub FrmCollections_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Add order fixes the indexes. 0 is the closed book used for unselected nodes, and 1 is
         ' the open book used for the selected node.
         Dim imageCollection As New ImageList
@@ -231,16 +231,16 @@ Public Class FrmCollections
         ' entries.
         TV.Nodes.Clear()
         CmbNewCollectionName.Focus()
-        Dim categoryList As LinkedList(Of DBJournalEntry) = Nothing
+        Dim collectionList As LinkedList(Of DBJournalEntry) = Nothing
         ' This local boolSuccess shadows the field, so a failed read never changes what showForm
         ' returns.
-        Dim boolSuccess As Boolean = DBJournalEntry.Gather(Me.session, categoryList, False, DBEntry.EnumEntryType.Collection, True, Nothing, False, False, False, "", False, DBEntry.EnumMediaType.Undefined, False, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, myCollectionType, show_notes_from_parent_stash:=True, return_collections_stash_only:=False)
+        Dim boolSuccess As Boolean = DBJournalEntry.Gather(Me.session, collectionList, False, DBEntry.EnumEntryType.Collection, True, Nothing, False, False, False, "", False, DBEntry.EnumMediaType.Undefined, False, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, myCollectionType, show_notes_from_parent_stash:=True, return_collections_stash_only:=False)
         If (boolSuccess = False) Then Exit Sub
 
         ' The early exits come before BeginUpdate, so every BeginUpdate is paired with EndUpdate.
-        If (categoryList.LongCount <= 0) Then Exit Sub
+        If (collectionList.LongCount <= 0) Then Exit Sub
         TV.BeginUpdate()
-        For Each item As DBJournalEntry In categoryList
+        For Each item As DBJournalEntry In collectionList
             Dim newNode As New TreeNode(item.NameTitle)
             newNode.Tag = item.ParentID
             newNode.Name = item.ID
@@ -347,29 +347,29 @@ Public Class FrmCollections
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub ToolStripSeparator2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripSeparator2.Click
+    Private Sub UncheckChildCollectionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UncheckChildCollectionsToolStripMenuItem.Click
         TreeViewMethods.CheckUnCheckTreeViewChildrenNodes(TV, False)
     End Sub
 
-    Private Sub DeleteCategoryToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteCollectionToolStripMenuItem.Click
+    Private Sub DeleteCollectionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteCollectionToolStripMenuItem.Click
         doDelete()
         ' This runs even when the deletion was declined or failed, so the tree is always reloaded
         ' from the database.
         doRefresh()
     End Sub
 
-    Private Sub TreeViewCategories_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TV.AfterLabelEdit
+    Private Sub TV_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TV.AfterLabelEdit
         ' A cancelled or unchanged edit carries no label and keeps the name.
         If (IsNothing(e.Node)) OrElse IsNothing(e.Label) Then Exit Sub
         doEdit(e.Node, e.Node.Name, e.Label)
     End Sub
 
-    Private Sub TreeViewCategories_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TV.AfterSelect
+    Private Sub TV_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TV.AfterSelect
         ' Copying the selected label here lets the Update button rename the selected node.
         TxtCollectionName.Text = e.Node.Text
     End Sub
 
-    Private Sub CmdUpdateCategory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdUpdate.Click
+    Private Sub CmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdUpdate.Click
         Dim currentNode As TreeNode = TV.SelectedNode
         If (IsNothing(currentNode)) Then Exit Sub
         doEdit(currentNode, currentNode.Name, TxtCollectionName.Text)
@@ -377,17 +377,17 @@ Public Class FrmCollections
     End Sub
 
     Public Sub doEdit(ByRef inputNode As TreeNode, ByVal entryID As String, ByVal strTitle As String)
-        Dim categoryList As Collections.Generic.LinkedList(Of DBJournalEntry) = Nothing
+        Dim collectionList As Collections.Generic.LinkedList(Of DBJournalEntry) = Nothing
         ' entryID is passed as the filter, so the entry is re-read from the database before
         ' renaming. This local boolSuccess shadows the field.
-        Dim boolSuccess As Boolean = DBJournalEntry.Gather(Me.session, categoryList, False, DBEntry.EnumEntryType.Collection, True, Nothing, False, False, False, entryID, False, DBEntry.EnumMediaType.Undefined, False, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, myCollectionType, show_notes_from_parent_stash:=True, return_collections_stash_only:=False)
+        Dim boolSuccess As Boolean = DBJournalEntry.Gather(Me.session, collectionList, False, DBEntry.EnumEntryType.Collection, True, Nothing, False, False, False, entryID, False, DBEntry.EnumMediaType.Undefined, False, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, myCollectionType, show_notes_from_parent_stash:=True, return_collections_stash_only:=False)
         If (boolSuccess = False) Then Exit Sub
 
 
-        If (categoryList.LongCount <= 0) Then Exit Sub
+        If (collectionList.LongCount <= 0) Then Exit Sub
         ' The list was checked to be non-empty just above, so this yields the first matching
         ' entry.
-        Dim item As DBJournalEntry = categoryList.ElementAtOrDefault(0)
+        Dim item As DBJournalEntry = collectionList.ElementAtOrDefault(0)
         item.NameTitle = strTitle
 
 
