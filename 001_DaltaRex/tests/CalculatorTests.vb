@@ -1,5 +1,5 @@
 ''' <summary>
-''' The calculators of the Tools menu (J28), driven through their own buttons: calculator #1 with
+''' The calculators of the Tools menu, driven through their own buttons: calculator #1 with
 ''' its trig and memory panels, and calculator #2's keypad.
 ''' </summary>
 Public Class CalculatorTests
