@@ -119,7 +119,6 @@ Public Class FrmAESEncrypt
                 Return
             End If
             myEntry = entries2Modify.Item(0)
-            Dim strHTML As String = ""
             Dim tempMemStream As System.IO.MemoryStream = Nothing
             If (DBJournalEntry.GetDocumentBlob(session, myEntry, tempMemStream) = True) Then
                 ' Blobs of 2 bytes or fewer are skipped, leaving RTBSource empty.
@@ -237,9 +236,8 @@ Public Class FrmAESEncrypt
         End If
         Dim tempArray As New ArrayList
         tempArray.Add(myEntry)
-        ' This local shadows the field of the same name, so the field is set through Me below.
-        Dim boolSuccess As Boolean = DBJournalEntry.InsertUpdate(session, tempArray, Me.boolMediaReplaced, False, False, DateTime.MinValue)
-        If (boolSuccess = True) Then
+        Dim boolSaved As Boolean = DBJournalEntry.InsertUpdate(session, tempArray, Me.boolMediaReplaced, False, False, DateTime.MinValue)
+        If (boolSaved = True) Then
             MessageBox.Show(My.Resources.STR_ENTRYSAVESUCCESS, My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.boolSuccess = True
             ' Child entry status is updated only after a successful save, before the form is

@@ -37,15 +37,15 @@ Public Class FrmChangePassword
             ElseIf Not Me.TxtPass1.Text.Equals(Me.TxtPass2.Text) Then 'New password for both fields not same
                 MessageBox.Show("Error:- New password and it's confirm password fields do not match each other! Please try again", "Passwords mismatch", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else ' correct password
-                Dim arrayTest As New ArrayList
+                Dim arrUsers As New ArrayList
                 Dim EncryptedData As String = ""
                 ' An empty new password is not encrypted, so the root user's stored password
                 ' becomes an empty string.
                 If (Me.TxtPass1.TextLength > 0) Then cCommonFunctions1.EncryptStringWithPassword(Me.TxtPass1.Text, (System.Text.Encoding.UTF8).GetString(cMyMELVONOR.factoryPassword), EncryptedData)
                 mainDBRoot.DBUserPassword = EncryptedData
-                arrayTest.Add(mainDBRoot)
+                arrUsers.Add(mainDBRoot)
 
-                If Not cMyMELVONOR.InsertUpdateEntriesInDB(Me.session, "DBUsers", arrayTest, Date.MinValue) Then
+                If Not cMyMELVONOR.InsertUpdateEntriesInDB(Me.session, "DBUsers", arrUsers, Date.MinValue) Then
                     MessageBox.Show("Error:-Failed to update DB!", "DB error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
                     ' compactDB rebuilds the root user from the session's password.

@@ -282,7 +282,7 @@ Public Class FrmContact
         ' stored blob is left as it is, and the same flag tells InsertUpdate whether media
         ' changed.
         If (boolMediaReplaced) Then
-            'adding the image to the jouirnal entry, if changed
+            'adding the image to the journal entry, if changed
             Dim tmpImage() As Byte = New Byte(0 To 1) {}
             If Not (IsNothing(PicBoxPhotograph.Image)) Then
                 tmpImage = cCommonFunctions1.ConvertBitmapToJpegByteArray(PicBoxPhotograph.Image)
@@ -347,8 +347,8 @@ Public Class FrmContact
         If (IsNothing(myJournalContact)) Then Exit Sub
         For Each elem As KeyValuePair(Of String, String) In myJournalContact.myPhoneNumbers
             ' The type lookup assumes every number key also exists among the types.
-            Dim sValue As String = myJournalContact.myPhoneNumbersTypes(elem.Key)
-            Dim lstViewItm As New ListViewItem(elem.Value & " (" & sValue & ")")
+            Dim sType As String = myJournalContact.myPhoneNumbersTypes(elem.Key)
+            Dim lstViewItm As New ListViewItem(elem.Value & " (" & sType & ")")
             lstViewItm.Tag = elem.Key
             ' The item name holds the key. Delete, update and selection map back to the data
             ' through it.
@@ -385,7 +385,7 @@ Public Class FrmContact
     End Sub
 
     ''' <summary>
-    ''' Updates the selected listitem phono with the new type and value
+    ''' Updates the selected list item phone number with the new type and value
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub CmdUpdatePhoneNo_Click(sender As System.Object, e As System.EventArgs) Handles CmdUpdatePhoneNo.Click
@@ -427,8 +427,8 @@ Public Class FrmContact
         If (IsNothing(myJournalContact)) Then Exit Sub
         For Each elem As KeyValuePair(Of String, String) In myJournalContact.myWebsites
             ' The type lookup assumes every website key also exists among the types.
-            Dim sValue As String = myJournalContact.myWebsiteTypes(elem.Key)
-            Dim lstViewItm As New ListViewItem(elem.Value & " (" & sValue & ")")
+            Dim sType As String = myJournalContact.myWebsiteTypes(elem.Key)
+            Dim lstViewItm As New ListViewItem(elem.Value & " (" & sType & ")")
             lstViewItm.Tag = elem.Key
             ' The item name holds the key used by delete, update and selection.
             lstViewItm.Name = elem.Key
@@ -493,12 +493,12 @@ Public Class FrmContact
 
     Private Sub CmdDOB_Click(sender As System.Object, e As System.EventArgs) Handles CmdDOB.Click
         ' Nothing for a DateTime is DateTime.MinValue.
-        Dim selectedDatetTme As DateTime = Nothing
-        If (FrmDateTimeSelect.showForm(Me, myJournalContact.myBirthday, selectedDatetTme)) Then
-            TxtDOB.Text = selectedDatetTme.ToLongDateString & "; " & selectedDatetTme.ToLongTimeString
+        Dim selectedDateTime As DateTime = Nothing
+        If (FrmDateTimeSelect.showForm(Me, myJournalContact.myBirthday, selectedDateTime)) Then
+            TxtDOB.Text = selectedDateTime.ToLongDateString & "; " & selectedDateTime.ToLongTimeString
             ' The birthday is updated only when the picker returns true. A cancelled pick leaves
             ' both the text and the stored date unchanged.
-            myJournalContact.myBirthday = selectedDatetTme
+            myJournalContact.myBirthday = selectedDateTime
         End If
     End Sub
 

@@ -123,15 +123,15 @@ Public Class FrmEntryAttachments
         End If
         ' An empty result means no stored record matched the selected ID.
         If myEntries.Count <= 0 Then Exit Sub
-        Dim myEntry As DBJournalEntry = myEntries(0)
+        Dim fileEntry As DBJournalEntry = myEntries(0)
 
         Dim dlgSaveFile As New SaveFileDialog
         ' The save dialog suggests the stored file name by default.
-        dlgSaveFile.FileName = myEntry.StoredFilename
+        dlgSaveFile.FileName = fileEntry.StoredFilename
         dlgSaveFile.Filter = "All files *.*|*.*"
         dlgSaveFile.Title = "Save media/attachment as"
         If dlgSaveFile.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
-        If DBJournalEntry.ExportFile(session, myEntry, dlgSaveFile.FileName) = True Then
+        If DBJournalEntry.ExportFile(session, fileEntry, dlgSaveFile.FileName) = True Then
             MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, dlgSaveFile.FileName), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, dlgSaveFile.FileName), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -40,12 +40,12 @@ Public Class FrmImageLargeView
         Me.Dispose()
     End Sub
 
-    Private Sub FrmCardLargeView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmImageLargeView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.CloseForm()
     End Sub
 
 
-    Private Sub FrmCardLargeView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmImageLargeView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If myWindowTitle.Length > 0 Then
             Me.Text = myWindowTitle
         End If
@@ -70,8 +70,8 @@ Public Class FrmImageLargeView
 
         ' Hooked on both the form and the picture box so the wheel zooms wherever the event is
         ' raised.
-        AddHandler Me.MouseWheel, New MouseEventHandler(AddressOf CardLargeViewWindowMouseWheel)
-        AddHandler PictureBox1.MouseWheel, New MouseEventHandler(AddressOf CardLargeViewWindowMouseWheel)
+        AddHandler Me.MouseWheel, New MouseEventHandler(AddressOf ImageLargeViewWindowMouseWheel)
+        AddHandler PictureBox1.MouseWheel, New MouseEventHandler(AddressOf ImageLargeViewWindowMouseWheel)
 
     End Sub
 
@@ -80,7 +80,7 @@ Public Class FrmImageLargeView
         PictureBox1.Image = myImage
     End Sub
 
-    Private Sub CardLargeViewWindowMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ImageLargeViewWindowMouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
         ' A delta of zero falls into the shrink branch.
         If e.Delta > 0 Then

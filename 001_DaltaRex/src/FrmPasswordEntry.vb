@@ -31,7 +31,7 @@ Public Class FrmPasswordEntry
         Return (configForm.boolSuccess)
     End Function
     Sub ReleaseAllControls()
-        'release how controls!
+        'Nothing to be released here!
 
     End Sub
     Sub CloseForm()

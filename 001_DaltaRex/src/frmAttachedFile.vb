@@ -1,11 +1,11 @@
 Public Class FrmAttachedFile
     'input session from the instantiating parent form.
     Public session As TeldeliaDiarySession = Nothing
-    'input here the returned entry object intake through to be updated or created with this form:
+    'input: the journal entry the file is attached to (its parent).
     Public myEntry As DBJournalEntry = Nothing
     'out the complete updated file record object
     Public myFile As New DBJournalEntry
-    'in of case of update - pass the ID of the item that needs to be updated, and this form with compose and load up the details for it.
+    'in case of update: the ID of the attached-file record to load and update.
     Public myFileID As String = ""
     'returns true if the call returns successful
     Public boolSuccess As Boolean = False
@@ -141,7 +141,7 @@ Public Class FrmAttachedFile
                 MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, myFile.StoredFilename), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 boolSuccess = True
 
-                'updates the children activity status to mark as discarded if update is successful.
+                'updates the attachment counts of the entry and its parents if update is successful.
                 DBJournalEntry.UpdateChildEntriesStatus(session, myEntry, 0)
                 Me.Close()
             Else
