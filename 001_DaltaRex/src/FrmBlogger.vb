@@ -136,11 +136,11 @@ Public Class FrmBlogger
 
         ' Fill the list of blogs
         Try
-            Dim post As BloggerEntry
-            For Each post In feed.Entries
-                CmbBlogs.Items.Add(post.Title.Text)
-                myBlogs.Add(post.PostUri.ToString, post.Title.Text)
-                myBlogUrls.Add(post.PostUri.ToString, post.AlternateUri.Content)
+            Dim blog As BloggerEntry
+            For Each blog In feed.Entries
+                CmbBlogs.Items.Add(blog.Title.Text)
+                myBlogs.Add(blog.PostUri.ToString, blog.Title.Text)
+                myBlogUrls.Add(blog.PostUri.ToString, blog.AlternateUri.Content)
             Next
             If feed.Entries.Count > 0 Then
                 boolConnected = True
@@ -168,9 +168,7 @@ fail:
 
         'blog
         Dim newpost As New BloggerEntry
-        Dim strContent As String = ""
-        strContent = RtfHtmlConversion.CommonFunctions.ConvertRtfToHtml(RTB.Rtf)
-        newpost.Content.Content = strContent
+        newpost.Content.Content = RtfHtmlConversion.CommonFunctions.ConvertRtfToHtml(RTB.Rtf)
         newpost.Content.Type = "html"
         newpost.Title.Text = TxtTitle.Text
         newpost.Published = New DateTime(DTPicker.Value.Ticks)

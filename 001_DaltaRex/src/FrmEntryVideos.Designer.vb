@@ -37,7 +37,7 @@ Partial Class FrmEntryVideos
         Me.CmdEdit = New System.Windows.Forms.Button()
         Me.CmdNew = New System.Windows.Forms.Button()
         Me.CmdOK = New System.Windows.Forms.Button()
-        Me.LVVox = New System.Windows.Forms.ListView()
+        Me.LVVideos = New System.Windows.Forms.ListView()
         CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -161,20 +161,20 @@ Partial Class FrmEntryVideos
         Me.CmdOK.Text = "Close"
         Me.CmdOK.UseVisualStyleBackColor = True
         '
-        'LVVox
+        'LVVideos
         '
-        Me.LVVox.BackColor = System.Drawing.Color.LemonChiffon
-        Me.LVVox.CheckBoxes = True
-        Me.LVVox.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2, Me.ColumnHeader3, Me.ColumnHeader4, Me.ColumnHeader5})
-        Me.LVVox.Font = New System.Drawing.Font("Segoe UI Semibold", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LVVox.FullRowSelect = True
-        Me.LVVox.GridLines = True
-        Me.LVVox.Location = New System.Drawing.Point(12, 95)
-        Me.LVVox.Name = "LVVox"
-        Me.LVVox.Size = New System.Drawing.Size(564, 320)
-        Me.LVVox.TabIndex = 37
-        Me.LVVox.UseCompatibleStateImageBehavior = False
-        Me.LVVox.View = System.Windows.Forms.View.Details
+        Me.LVVideos.BackColor = System.Drawing.Color.LemonChiffon
+        Me.LVVideos.CheckBoxes = True
+        Me.LVVideos.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2, Me.ColumnHeader3, Me.ColumnHeader4, Me.ColumnHeader5})
+        Me.LVVideos.Font = New System.Drawing.Font("Segoe UI Semibold", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LVVideos.FullRowSelect = True
+        Me.LVVideos.GridLines = True
+        Me.LVVideos.Location = New System.Drawing.Point(12, 95)
+        Me.LVVideos.Name = "LVVideos"
+        Me.LVVideos.Size = New System.Drawing.Size(564, 320)
+        Me.LVVideos.TabIndex = 37
+        Me.LVVideos.UseCompatibleStateImageBehavior = False
+        Me.LVVideos.View = System.Windows.Forms.View.Details
         '
         'FrmEntryVideos
         '
@@ -190,7 +190,7 @@ Partial Class FrmEntryVideos
         Me.Controls.Add(Me.CmdEdit)
         Me.Controls.Add(Me.CmdNew)
         Me.Controls.Add(Me.CmdOK)
-        Me.Controls.Add(Me.LVVox)
+        Me.Controls.Add(Me.LVVideos)
         Me.Font = New System.Drawing.Font("Segoe UI Semibold", 9.75!, System.Drawing.FontStyle.Bold)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -218,5 +218,5 @@ Partial Class FrmEntryVideos
     Friend WithEvents CmdEdit As System.Windows.Forms.Button
     Friend WithEvents CmdNew As System.Windows.Forms.Button
     Friend WithEvents CmdOK As System.Windows.Forms.Button
-    Friend WithEvents LVVox As System.Windows.Forms.ListView
+    Friend WithEvents LVVideos As System.Windows.Forms.ListView
 End Class

@@ -46,15 +46,15 @@ Public Class FrmEntryVideos
     End Sub
 
     Public Sub doReindexVideos()
-        LVVox.Items.Clear()
+        LVVideos.Items.Clear()
         Dim Entries As LinkedList(Of DBJournalEntry) = Nothing
         ' The entry's media of type Video, as FrmEntryVox lists its recordings.
         If Not DBJournalEntry.Gather(session, Entries, False, DBEntry.EnumEntryType.Multimedia, True, Nothing, False, False, False, myEntry.ID, True, DBEntry.EnumMediaType.Video, True, 0, False, False, DBEntry.EnumCategoryType.Notebook, False, DBEntry.EnumCollectionType.Notebook, False, False) Then Exit Sub
-        LVVox.BeginUpdate()
+        LVVideos.BeginUpdate()
         For Each a As DBJournalEntry In Entries
             AddLVVideoEntry(a)
         Next
-        LVVox.EndUpdate()
+        LVVideos.EndUpdate()
         LabelCount.Text = Entries.LongCount & " videos stored in DB."
     End Sub
 
@@ -67,7 +67,7 @@ Public Class FrmEntryVideos
         ' The ID in Tag is what edit, delete, export and play use to re-read the record.
         lvItem.Tag = inputEntry.ID
         lvItem.Name = inputEntry.ID
-        LVVox.Items.Add(lvItem)
+        LVVideos.Items.Add(lvItem)
     End Sub
 
     Private Sub CmdRefresh_Click(sender As Object, e As EventArgs) Handles CmdRefresh.Click
@@ -116,15 +116,15 @@ Public Class FrmEntryVideos
         doEditEntry()
     End Sub
 
-    Private Sub LVVox_DoubleClick(sender As Object, e As EventArgs) Handles LVVox.DoubleClick
+    Private Sub LVVideos_DoubleClick(sender As Object, e As EventArgs) Handles LVVideos.DoubleClick
         doEditEntry()
     End Sub
 
     Public Sub doEditEntry()
-        If LVVox.SelectedItems.Count <= 0 Then
+        If LVVideos.SelectedItems.Count <= 0 Then
             Exit Sub
         End If
-        Dim videoEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
+        Dim videoEntry As DBJournalEntry = getMediaEntry(LVVideos.SelectedItems.Item(0).Tag)
         If IsNothing(videoEntry) Then
             Exit Sub
         End If
@@ -158,13 +158,13 @@ Public Class FrmEntryVideos
     ''' Deletes the checked rows permanently after the user agrees.
     ''' </summary>
     Public Sub doDelete()
-        If LVVox.CheckedItems.Count <= 0 Then
+        If LVVideos.CheckedItems.Count <= 0 Then
             Exit Sub
         End If
         If MessageBox.Show(My.Resources.STR_QUESTION_ENTRY_DELETION, "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> DialogResult.Yes Then
             Exit Sub
         End If
-        For Each lvItem As ListViewItem In LVVox.CheckedItems
+        For Each lvItem As ListViewItem In LVVideos.CheckedItems
             Dim aEntries As ArrayList = Nothing
             If Not cMyMELVONOR.GatherEntriesFromDBExt(session, "DBJournalEntry", aEntries, lvItem.Tag, False) Then Continue For
             If aEntries.Count <= 0 Then Continue For
@@ -176,10 +176,10 @@ Public Class FrmEntryVideos
     End Sub
 
     Private Sub CmdExport_Click(sender As Object, e As EventArgs) Handles CmdExport.Click
-        If LVVox.SelectedItems.Count <= 0 Then
+        If LVVideos.SelectedItems.Count <= 0 Then
             Exit Sub
         End If
-        Dim videoEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
+        Dim videoEntry As DBJournalEntry = getMediaEntry(LVVideos.SelectedItems.Item(0).Tag)
         If IsNothing(videoEntry) Then
             Exit Sub
         End If
@@ -228,10 +228,10 @@ Public Class FrmEntryVideos
     ''' default program.
     ''' </summary>
     Public Sub doPlay()
-        If LVVox.SelectedItems.Count <= 0 Then
+        If LVVideos.SelectedItems.Count <= 0 Then
             Exit Sub
         End If
-        Dim videoEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
+        Dim videoEntry As DBJournalEntry = getMediaEntry(LVVideos.SelectedItems.Item(0).Tag)
         If IsNothing(videoEntry) Then
             Exit Sub
         End If

@@ -178,8 +178,8 @@ Public Class FrmEntryVox
             Exit Sub
         End If
 
-        Dim dbEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
-        If IsNothing(dbEntry) Then
+        Dim voiceEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
+        If IsNothing(voiceEntry) Then
             Exit Sub
         End If
 
@@ -193,7 +193,7 @@ Public Class FrmEntryVox
             Exit Sub
         End If
 
-        If DBJournalEntry.ExportFile(session, dbEntry, SaveFileDialog1.FileName) Then
+        If DBJournalEntry.ExportFile(session, voiceEntry, SaveFileDialog1.FileName) Then
             MessageBox.Show(String.Format(My.Resources.STR_FILESAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_SUCCESS, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             MessageBox.Show(String.Format(My.Resources.STR_FILENOTSAVED, SaveFileDialog1.FileName), My.Resources.STR_CAPTION_FAILED, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -228,14 +228,14 @@ Public Class FrmEntryVox
             Exit Sub
         End If
 
-        Dim dbEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
-        If IsNothing(dbEntry) Then
+        Dim voiceEntry As DBJournalEntry = getMediaEntry(LVVox.SelectedItems.Item(0).Tag)
+        If IsNothing(voiceEntry) Then
             Exit Sub
         End If
 
         ' The lookup above makes sure the record still exists before the player is opened with its
         ' ID.
-        FrmPlaySound.showForm(session, dbEntry.ID)
+        FrmPlaySound.showForm(session, voiceEntry.ID)
     End Sub
 
 

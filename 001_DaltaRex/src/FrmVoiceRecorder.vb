@@ -23,8 +23,8 @@ Public Class FrmVoiceRecorder
     End Sub
 
     Public Shared Sub showForm()
-        Dim objDescription As New FrmVoiceRecorder
-        objDescription.ShowDialog()  ' Show the dialog.
+        Dim objVoiceRecorder As New FrmVoiceRecorder
+        objVoiceRecorder.ShowDialog()  ' Show the dialog.
     End Sub
     ''' <summary>
     ''' Returns False without showing the dialog when there is no entry. Otherwise it returns True
@@ -140,7 +140,7 @@ Public Class FrmVoiceRecorder
         If Not IsNothing(writer) Then
             Try
                 writer.Close()
-                fInput.Dispose()
+                fOutput.Dispose()
             Catch ex As Exception
             End Try
         End If
@@ -148,7 +148,7 @@ Public Class FrmVoiceRecorder
 
     Public writer As WaveFileWriter = Nothing
     Public waveIn As IWaveIn = Nothing
-    Public fInput As FileStream = Nothing
+    Public fOutput As FileStream = Nothing
 
     Private Sub CmdRecord_Click(sender As System.Object, e As System.EventArgs) Handles CmdRecord.Click
         Try
@@ -164,8 +164,8 @@ Public Class FrmVoiceRecorder
                 End If
                 ' FileMode.Create truncates the temp file, which drops any recording loaded by
                 ' configure or made earlier.
-                fInput = New FileStream(strOutputFile, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
-                writer = New WaveFileWriter(fInput, waveIn.WaveFormat)
+                fOutput = New FileStream(strOutputFile, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+                writer = New WaveFileWriter(fOutput, waveIn.WaveFormat)
                 AddHandler waveIn.DataAvailable, New EventHandler(Of WaveInEventArgs)(AddressOf waveIn_DataAvailable)
                 AddHandler waveIn.RecordingStopped, New EventHandler(Of StoppedEventArgs)(AddressOf waveIn_RecordingStopped)
                 waveIn.StartRecording()
@@ -225,8 +225,8 @@ Public Class FrmVoiceRecorder
                 waveIn = Nothing
                 writer.Close()
                 writer = Nothing
-                fInput.Close()
-                fInput.Dispose()
+                fOutput.Close()
+                fOutput.Dispose()
                 CmdRecord.Enabled = True
                 CmdStop.Enabled = False
                 LabelStatus.Text = "Recording complete."
@@ -239,16 +239,16 @@ Public Class FrmVoiceRecorder
     End Sub
 
     Private Sub CmdSaveAs_Click(sender As System.Object, e As System.EventArgs) Handles CmdSaveAs.Click
-        Dim objOpenFileDialog As New SaveFileDialog()
-        objOpenFileDialog.FileName = cCommonFunctions1.GenerateNewFilename()
-        objOpenFileDialog.Filter = "wave files *.wav|*.wav"
+        Dim objSaveFileDialog As New SaveFileDialog()
+        objSaveFileDialog.FileName = cCommonFunctions1.GenerateNewFilename()
+        objSaveFileDialog.Filter = "wave files *.wav|*.wav"
 
-        objOpenFileDialog.Title = "Save sound file as"
+        objSaveFileDialog.Title = "Save sound file as"
 
         ' Show the dialog so the user can select a file.
-        If objOpenFileDialog.ShowDialog() = DialogResult.OK Then
+        If objSaveFileDialog.ShowDialog() = DialogResult.OK Then
 
-            cCommonFunctions1.CopyFileToFile(strOutputFile, objOpenFileDialog.FileName)
+            cCommonFunctions1.CopyFileToFile(strOutputFile, objSaveFileDialog.FileName)
 
         End If
     End Sub

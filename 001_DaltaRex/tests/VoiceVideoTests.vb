@@ -235,7 +235,7 @@ Public Class VoiceVideoTests
             Dim messages = Drive(Sub() changed = FrmEntryVideos.showForm(session, entry),
                 Sub(f)
                     Dim videos = DirectCast(f, FrmEntryVideos)
-                    Dim list = Ctl(Of ListView)(f, "LVVox")
+                    Dim list = Ctl(Of ListView)(f, "LVVideos")
                     Assert.True(videos.AttachVideo(clip))
                     listed.AddRange(list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
                     Assert.True(videos.ExportVideo(list.Items(0).Tag, copy))
