@@ -177,17 +177,15 @@ Public Class Number
         Return d
     End Operator
     Public Shared Widening Operator CType(ByVal x As Long) As Number
-        Dim n As New Number(x)
-        Return n
+        Return New Number(x)
     End Operator
     Public Shared Widening Operator CType(ByVal x As Double) As Number
-        Dim n As New Number(x)
-        Return n
+        Return New Number(x)
     End Operator
     Public Function NumberToString(ByVal x As Number) As String
         Dim s, s1 As String
-        Dim r, t As realnum
-        If IsNothing(calculator) Then Return "" Else
+        Dim t As realnum
+        If IsNothing(calculator) Then Return ""
         If x.real Then
             Return x.rval
         ElseIf calculator.PolarToolStripMenuItem.Checked Then
@@ -264,14 +262,11 @@ Public Class Number
         Return z
     End Function
     Public Function fw() As String
-        Dim s As String
         ' The field order here must match the order that fr reads back.
-        s = rval.fw + "*" + ival.fw + "*" + modulus.fw + "*" + amplitude.fw
-        Return s
+        Return rval.fw + "*" + ival.fw + "*" + modulus.fw + "*" + amplitude.fw
     End Function
     Public Sub fr(ByRef s As String)
-        Dim ss(4) As String
-        ss = s.Split("*")
+        Dim ss As String() = s.Split("*")
         rval.fr(ss(0))
         ival.fr(ss(1))
         modulus.fr(ss(2))
@@ -311,8 +306,7 @@ Public Class Number
                 End If
             End If
         Else
-            'somthing very wrong has happened
-            'errror value
+            ' Neither form is finite: the value is left as it is (NaN or infinite).
         End If
     End Sub
 End Class

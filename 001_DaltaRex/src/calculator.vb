@@ -3,9 +3,9 @@ Imports System.Globalization
 Public Class calculator
     Public prvAns As Number = New Number(0)
     ''' <summary>Not 0 after a result, so the next input starts a new expression.</summary>
-    Public s As Integer = 0
+    Public resultShown As Integer = 0
     ''' <summary>0 after a good evaluation, 1 after an error (the error is in comment).</summary>
-    Public inv As Integer = 0
+    Public invalid As Integer = 0
     Public mem As memory = Nothing
     Private src As String
     Private pos As Integer
@@ -36,10 +36,10 @@ Public Class calculator
         Try
             prvAns = evaluate(expression.Text)
             answer.Text = prvAns.toString(Me)
-            inv = 0
-            s = 1
+            invalid = 0
+            resultShown = 1
         Catch ex As Exception
-            inv = 1
+            invalid = 1
             comment.Text = ex.Message
         End Try
         expression.Select()
@@ -51,8 +51,8 @@ Public Class calculator
 
     ''' <summary>Puts text at the caret, first dropping the expression of the last result.</summary>
     Public Sub insert(ByVal text As String)
-        If Not s = 0 Then
-            s = 0
+        If Not resultShown = 0 Then
+            resultShown = 0
             expression.Clear()
         End If
         ' Getting the focus selects all the text, so the caret and selection are put back first.
@@ -64,8 +64,8 @@ Public Class calculator
     End Sub
 
     Private Sub expression_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles expression.KeyPress
-        If Not s = 0 Then
-            s = 0
+        If Not resultShown = 0 Then
+            resultShown = 0
             expression.Clear()
         End If
     End Sub

@@ -16,20 +16,20 @@ Public Class memory
     Public valx As Number = New Number(0)
     Public valy As Number = New Number(0)
     ''' <summary>
-    ''' a is ByRef, so passing a slot field here replaces that field itself. c is only used in the
-    ''' message shown to the user.
+    ''' slot is ByRef, so passing a slot field here replaces that field itself. letter is only used
+    ''' in the message shown to the user.
     ''' </summary>
-    Sub performop(ByRef a As Number, ByVal op As memory.operation, ByVal c As Char)
+    Sub performop(ByRef slot As Number, ByVal op As memory.operation, ByVal letter As Char)
         Select Case op
             Case memory.operation.opstore
-                a = calculator.prvAns
-                calculator.comment.Text = "Value stored in " & c & "."
+                slot = calculator.prvAns
+                calculator.comment.Text = "Value stored in " & letter & "."
             Case memory.operation.opadd
-                a = a + calculator.prvAns
-                calculator.comment.Text = "Value added to " & c & "." + Environment.NewLine + "Now," + c + "=" + a.toString(calculator) + "."
+                slot = slot + calculator.prvAns
+                calculator.comment.Text = "Value added to " & letter & "." + Environment.NewLine + "Now," + letter + "=" + slot.toString(calculator) + "."
             Case memory.operation.opsub
-                a = a - calculator.prvAns
-                calculator.comment.Text = "Value subtracted from " & c & "." + Environment.NewLine + "Now," + c + "=" + a.toString(calculator) + "."
+                slot = slot - calculator.prvAns
+                calculator.comment.Text = "Value subtracted from " & letter & "." + Environment.NewLine + "Now," + letter + "=" + slot.toString(calculator) + "."
         End Select
     End Sub
 
@@ -58,10 +58,10 @@ Public Class memory
 
     ''' <summary>
     ''' This shares the slot buttons' Click with memorybut_Click. Focus goes back to the expression
-    ''' only when calculator.s is 0.
+    ''' only when calculator.resultShown is 0.
     ''' </summary>
     Private Sub sel(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click, E.Click, Y.Click, B.Click, D.Click, C.Click, F.Click, M.Click, X.Click, A.Click, viewall.Click, Clear.Click
-        If calculator.s = 0 Then
+        If calculator.resultShown = 0 Then
             calculator.expression.Select()
         End If
     End Sub
@@ -69,7 +69,7 @@ Public Class memory
     Private Sub memorybut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles M.Click, X.Click, Y.Click, E.Click, D.Click, C.Click, B.Click, A.Click, F.Click
         calculator.Select()
         calculator.comment.Text = ""
-        Dim stype As memory.operation
+        Dim op As memory.operation
         If memsto.Checked Or memsub.Checked Or memadd.Checked Then
             ' In any store, add or subtract mode, an empty expression leaves every slot unchanged.
             If calculator.expression.TextLength = 0 Then
@@ -78,50 +78,50 @@ Public Class memory
             ' Equals is clicked first so that prvAns holds the result of the current expression
             ' before performop reads it.
             calculator.eqls.PerformClick()
-            ' The slot changes only when calculator.inv is 0 after evaluation; otherwise the click
+            ' The slot changes only when calculator.invalid is 0 after evaluation; otherwise the click
             ' does nothing further.
-            If calculator.inv = 0 Then
+            If calculator.invalid = 0 Then
                 ' If more than one mode box were checked, Store wins over Add, and Add wins over
                 ' Sub.
                 If memsto.Checked Then
-                    stype = memory.operation.opstore
+                    op = memory.operation.opstore
                 Else
                     If memadd.Checked Then
-                        stype = memory.operation.opadd
+                        op = memory.operation.opadd
                     Else
-                        stype = memory.operation.opsub
+                        op = memory.operation.opsub
                     End If
                 End If
                 If Object.Equals(sender, A) Then
                     ' CChar takes the first character of the button text, which is the Greek
                     ' letter shown, not the control name.
-                    performop(vala, stype, CChar(sender.text))
+                    performop(vala, op, CChar(sender.text))
                 Else
                     If Object.Equals(sender, B) Then
-                        performop(valb, stype, CChar(sender.text))
+                        performop(valb, op, CChar(sender.text))
                     Else
                         If Object.Equals(sender, C) Then
-                            performop(valc, stype, CChar(sender.text))
+                            performop(valc, op, CChar(sender.text))
                         Else
                             If Object.Equals(sender, D) Then
-                                performop(vald, stype, CChar(sender.text))
+                                performop(vald, op, CChar(sender.text))
                             Else
                                 ' Me is needed here because VB names are not case-sensitive, so a
                                 ' bare E would mean the handler's e parameter, not the E button.
                                 If Object.Equals(sender, Me.E) Then
-                                    performop(vale, stype, CChar(sender.text))
+                                    performop(vale, op, CChar(sender.text))
                                 Else
                                     If Object.Equals(sender, F) Then
-                                        performop(valf, stype, CChar(sender.text))
+                                        performop(valf, op, CChar(sender.text))
                                     Else
                                         If Object.Equals(sender, M) Then
-                                            performop(valm, stype, CChar(sender.text))
+                                            performop(valm, op, CChar(sender.text))
                                         Else
                                             If Object.Equals(sender, X) Then
-                                                performop(valx, stype, CChar(sender.text))
+                                                performop(valx, op, CChar(sender.text))
                                             Else
                                                 If Object.Equals(sender, Y) Then
-                                                    performop(valy, stype, CChar(sender.text))
+                                                    performop(valy, op, CChar(sender.text))
                                                 End If
                                             End If
                                         End If
@@ -134,10 +134,10 @@ Public Class memory
             End If
 
         Else
-            ' When calculator.s is not 0, the old expression is dropped, so the letter starts a
+            ' When calculator.resultShown is not 0, the old expression is dropped, so the letter starts a
             ' new expression instead of being appended to it.
-            If Not calculator.s = 0 Then
-                calculator.s = 0
+            If Not calculator.resultShown = 0 Then
+                calculator.resultShown = 0
                 calculator.expression.Clear()
                 calculator.expression.Select()
             End If
@@ -155,28 +155,27 @@ Public Class memory
     ''' </summary>
     Private Sub memsub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles memsub.Click
         calculator.comment.Text = ""
-        memadd.Checked = 0
-        memsto.Checked = 0
+        memadd.Checked = False
+        memsto.Checked = False
         calculator.Select()
     End Sub
 
     Private Sub memadd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles memadd.Click
         calculator.comment.Text = ""
-        memsub.Checked = 0
-        memsto.Checked = 0
+        memsub.Checked = False
+        memsto.Checked = False
         calculator.Select()
     End Sub
 
     Private Sub memsto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles memsto.Click
         calculator.comment.Text = ""
-        memadd.Checked = 0
-        memsub.Checked = 0
+        memadd.Checked = False
+        memsub.Checked = False
         calculator.Select()
     End Sub
 
     Private Sub viewall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles viewall.Click
         calculator.comment.Text = ""
-        Dim valas As String = Convert.ToString(vala)
         MsgBox(A.Text & "=" & vala.toString(calculator) + Environment.NewLine + B.Text & "=" & valb.toString(calculator) + Environment.NewLine + C.Text & "=" & valc.toString(calculator) + Environment.NewLine + D.Text & "=" & vald.toString(calculator) + Environment.NewLine + Me.E.Text & "=" & vale.toString(calculator) + Environment.NewLine + F.Text & "=" & valf.toString(calculator) + Environment.NewLine + M.Text & "=" & valm.toString(calculator) + Environment.NewLine + X.Text & "=" & valx.toString(calculator) + Environment.NewLine + Y.Text & "=" & valy.toString(calculator) + Environment.NewLine)
     End Sub
 

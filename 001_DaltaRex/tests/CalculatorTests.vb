@@ -53,7 +53,7 @@ Public Class CalculatorTests
     Public Sub ComplexExpressionsGiveRectangularResults()
         Dim c = Calc1()
         Assert.Equal("2+3i", Eval(c, "2+3*i"))
-        Assert.Equal(0, c.inv)
+        Assert.Equal(0, c.invalid)
         Assert.Equal("0+2i", Eval(c, "(1+i)*(1+i)"))
         ' A negated number keeps its angle in (-π, π], so its root is +2i, as for 0-4.
         Assert.EndsWith("+2i", Eval(c, "sqrt(-4)"))
@@ -84,16 +84,16 @@ Public Class CalculatorTests
     End Sub
 
     <Fact>
-    Public Sub BadExpressionsSetInvAndKeepThePreviousAnswer()
+    Public Sub BadExpressionsSetInvalidAndKeepThePreviousAnswer()
         Dim c = Calc1()
         Eval(c, "1+1")
         Dim before As Number = c.prvAns
         Eval(c, "(2+3")
-        Assert.NotEqual(0, c.inv)
+        Assert.NotEqual(0, c.invalid)
         Assert.Contains("Missing", Ctl(c, "comment").Text)
         Assert.Same(before, c.prvAns)
         Eval(c, "foo+1")
-        Assert.NotEqual(0, c.inv)
+        Assert.NotEqual(0, c.invalid)
         Assert.Contains("foo", Ctl(c, "comment").Text)
         Assert.Same(before, c.prvAns)
     End Sub
