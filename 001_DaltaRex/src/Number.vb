@@ -3,21 +3,21 @@
 ''' operators set both, so either form can be read without converting.
 ''' </summary>
 Public Class Number
-    Public rval, ival As realnum
-    Public modulus, amplitude As realnum
+    Public rval, ival As Double
+    Public modulus, amplitude As Double
     Public calculator As calculator = Nothing
     Public Sub new()
-        rval = New realnum
-        ival = New realnum
-        modulus = New realnum
-        amplitude = New realnum
+        rval = New Double
+        ival = New Double
+        modulus = New Double
+        amplitude = New Double
     End Sub
     Public Sub new(ByRef calculator As calculator)
         Me.calculator = calculator
-        rval = New realnum
-        ival = New realnum
-        modulus = New realnum
-        amplitude = New realnum
+        rval = New Double
+        ival = New Double
+        modulus = New Double
+        amplitude = New Double
     End Sub
     Public Sub new(ByVal x As Number)
         rval = x.rval
@@ -134,7 +134,7 @@ Public Class Number
     End Operator
     Public Shared Operator /(ByVal a As Number, ByVal b As Number) As Number
         Dim c As New Number
-        Dim d As realnum = b.rval ^ 2 + b.ival ^ 2
+        Dim d As Double = b.rval ^ 2 + b.ival ^ 2
         c.rval = (a.rval * b.rval + a.ival * b.ival) / d
         c.ival = (a.ival * b.rval - a.rval * b.ival) / d
         c.modulus = a.modulus / b.modulus
@@ -161,10 +161,10 @@ Public Class Number
         ' Log(0) is not defined: a power of zero is 0, and 1 when the exponent is 0 too.
         If a.modulus = 0 Then Return New Number(If(b.modulus = 0, 1, 0))
         Dim d As New Number
-        Dim c, e As realnum
+        Dim c, e As Double
         c = Math.Cos(b.amplitude)
         e = Math.E
-        Dim f As realnum = Math.Sin(b.amplitude)
+        Dim f As Double = Math.Sin(b.amplitude)
         ' Computes exp(b·ln a) in polar form. For example, i^2 gives modulus 1^2·e^0 = 1 and
         ' amplitude π, so rval is -1 and ival is about 1.2e-16 until adjust clears it.
         d.modulus = a.modulus ^ (b.modulus * c) * e ^ ((-a.amplitude) * b.modulus * f)
@@ -184,7 +184,7 @@ Public Class Number
     End Operator
     Public Function NumberToString(ByVal x As Number) As String
         Dim s, s1 As String
-        Dim t As realnum
+        Dim t As Double
         If IsNothing(calculator) Then Return ""
         If x.real Then
             Return x.rval

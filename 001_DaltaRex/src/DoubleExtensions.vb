@@ -2,10 +2,9 @@ Imports System.Globalization
 Imports System.Runtime.CompilerServices
 
 ''' <summary>
-''' realnum is Double (project Import realnum = System.Double); these give Number its fw, fr and
-''' validfr.
+''' Number's parts are Doubles; these give them fw, fr and validfr.
 ''' </summary>
-Public Module realnum_ext
+Public Module DoubleExtensions
     <Extension()> Public Function fw(ByVal x As Double) As String
         Return x.ToString("R", CultureInfo.InvariantCulture)
     End Function
